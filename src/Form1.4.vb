@@ -489,17 +489,13 @@ Partial Public Class Form1
 #Region " ID decections "
 
 #Region " Plain Text of Commands. Basically the key "
-    Public Property ID() As ArrayList
 #End Region 'ID decections
 
 #End Region 'ID decections
 
 #Region " Binary and Write"
     ' Array that contains the Binary of ID
-    Public Property Q_Binary() As ArrayList
     ' Array that contains whether item needs to have data written or need to be read
-
-    Public Property Q_Write() As ArrayList
 #End Region ' BinaryID and Write
 
     ' Whether a PV request is outstanding

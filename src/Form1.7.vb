@@ -357,7 +357,7 @@ Partial Public Class Form1
                             DisplayParameter.OUTLShort = CBool(MyValue)
 
                         Case "DATALOGINTERVAL"
-                            DataLog.SecCount() = Val(MyValue)
+                            DataLog.SecCount = Val(MyValue)
                     End Select
                     strLine = HP.ReadLine()
                 Loop

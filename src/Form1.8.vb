@@ -71,6 +71,7 @@ Partial Public Class Form1
         Dim PointStep As Integer
         Dim MinPixelGap As Integer
         Dim dash As Single() = {4, 2, 4, 2}
+        Dim MyPU As Double
 
         ' Despite its name, xLeft is the height in pixels of the output strip reserved at the
         ' bottom of the chart, and 0 when the strip is off. The long form takes half of what is

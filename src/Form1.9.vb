@@ -524,5 +524,4 @@ Partial Public Class Form1
 
     End Sub
 
-    Public Delegate Sub UpdateFormDelegate()
 End Class
