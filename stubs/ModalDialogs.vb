@@ -1,22 +1,25 @@
 ' Mono only, compiled into TellaNor off Windows beside the serial-port stand-in. Under Mono a dialog
 ' that ends ShowDialog by hiding itself (CommPortDialog, DataLog, StripChart, SaveAll and Sensor
-' do) leaves its owner disabled, where Windows enables it again. When such a dialog has gone, this
-' enables TellaNor's forms again as Windows would.
+' do) leaves the forms it disabled for ShowDialog disabled, where Windows enables them again. Once
+' such a dialog is hidden, this enables those forms as Windows would.
+Imports System.Reflection
+
 Partial Public Class Form1
-    Private ShownDialog As Form
+    Private Shared ReadOnly DisabledByDialog As FieldInfo = GetType(Form).GetField("disabled_by_showdialog", BindingFlags.Instance Or BindingFlags.NonPublic)
 
     Private Sub Form1_WatchDialogs(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AddHandler Application.Idle, AddressOf EnableAfterHiddenDialog
     End Sub
 
     Private Sub EnableAfterHiddenDialog(ByVal sender As Object, ByVal e As System.EventArgs)
-        For Each f As Form In Application.OpenForms
-            If f.Modal AndAlso f.Visible AndAlso f IsNot Me AndAlso f.GetType().Assembly Is GetType(Form1).Assembly Then ShownDialog = f
-        Next
-        If ShownDialog Is Nothing OrElse ShownDialog.Visible Then Exit Sub
-        ShownDialog = Nothing
-        For Each f As Form In Application.OpenForms
-            If f.GetType().Assembly Is GetType(Form1).Assembly Then f.Enabled = True
+        For Each Field As FieldInfo In My.Forms.GetType().GetFields()
+            Dim Dialog As Form = TryCast(Field.GetValue(My.Forms), Form)
+            If Dialog Is Nothing OrElse Dialog.Visible OrElse Dialog.IsDisposed Then Continue For
+            Dim Disabled As ArrayList = CType(DisabledByDialog.GetValue(Dialog), ArrayList)
+            For Each Owner As Form In Disabled
+                Owner.Enabled = True
+            Next
+            Disabled.Clear()
         Next
     End Sub
 End Class

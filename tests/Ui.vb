@@ -1,0 +1,159 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs TellaNor's forms as the program does: all default instances on one STA thread with a
+''' message loop, joined to the controller stand-in over a pseudo-terminal pair. The tests drive
+''' the forms through it and answer the message boxes and file dialogs the program opens.
+''' </summary>
+Friend Module Ui
+    Public Const TestPort As String = "/dev/ttyUSB7"
+    Public Const SilentPort As String = "/dev/ttyUSB8"
+    Public ReadOnly Errors As New List(Of Exception)
+    Private Pump As Control
+    Private Line As Controller.Controller
+
+    Public ReadOnly Property Forms As TellaNor.My.MyProject.MyForms
+        Get
+            Return TellaNor.My.MyProject.Forms
+        End Get
+    End Property
+
+    Public Function MruFile(ByVal Name As String) As String
+        Return Environment.GetFolderPath(Environment.SpecialFolder.History) & "\" & Name
+    End Function
+
+    Private Sub StartUi()
+        If Pump IsNot Nothing Then Exit Sub
+        Dim Ready As New ManualResetEventSlim()
+        Dim UiThread As New Thread(Sub()
+                                       AddHandler Application.ThreadException, Sub(s, e) Errors.Add(e.Exception)
+                                       Pump = New Control()
+                                       Pump.CreateControl()
+                                       Ready.Set()
+                                       Application.Run()
+                                   End Sub) With {.IsBackground = True}
+        UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.Start()
+        Ready.Wait()
+    End Sub
+
+    Public Sub OnUi(ByVal Work As Action)
+        StartUi()
+        Pump.Invoke(Work)
+    End Sub
+
+    Public Function OnUi(Of T)(ByVal Work As Func(Of T)) As T
+        StartUi()
+        Return CType(Pump.Invoke(Work), T)
+    End Function
+
+    ''' <summary>Starts work that opens a modal dialog and returns while it is open.</summary>
+    Public Sub Post(ByVal Work As Action)
+        StartUi()
+        Pump.BeginInvoke(Work)
+    End Sub
+
+    Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 20)
+        Dim Deadline As Date = Now.AddSeconds(Seconds)
+        Do Until OnUi(Condition)
+            If Errors.Count > 0 Then Throw New Exception("The program failed", Errors(0))
+            If Now > Deadline Then Throw New TimeoutException("Waited in vain; open: " & OnUi(Function() String.Join(", ", Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).Select(Function(f) f.GetType().Name & " " & If(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f), f.Text)))))
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    Private Function OpenForm(ByVal TypeName As String) As Form
+        Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.GetType().FullName.EndsWith(TypeName))
+    End Function
+
+    ''' <summary>Waits for a message box, closes it with Result and returns its text.</summary>
+    Public Function Answer(Optional ByVal Result As DialogResult = DialogResult.OK) As String
+        WaitFor(Function() OpenForm("MessageBoxForm") IsNot Nothing)
+        Return OnUi(Function()
+                        Dim Box As Form = OpenForm("MessageBoxForm")
+                        Dim Text As String = CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
+                        Box.DialogResult = Result
+                        Return Text
+                    End Function)
+    End Function
+
+    ''' <summary>Waits for a file dialog and picks FileName in it, or cancels it for Nothing.</summary>
+    Public Sub ChooseFile(ByVal FileName As String)
+        WaitFor(Function() OpenForm("DialogForm") IsNot Nothing)
+        OnUi(Sub()
+                 Dim Dialog As Form = OpenForm("DialogForm")
+                 Dim Buttons = Dialog.Controls.OfType(Of Button)()
+                 If FileName Is Nothing Then
+                     Buttons.First(Function(b) b.Text = "Cancel").PerformClick()
+                 Else
+                     Dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+                     Buttons.First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                 End If
+             End Sub)
+    End Sub
+
+    ''' <summary>The controller stand-in, on the far end of TestPort; SilentPort has nobody there.</summary>
+    Public Function Device() As Controller.Controller
+        If Line Is Nothing Then
+            Dim Pairs = {({TestPort, "/tmp/tellanor-test-line"}), ({SilentPort, "/tmp/tellanor-silent-line"})}
+            For Each Pair In Pairs
+                Dim Socat As Process = Process.Start("socat", "pty,raw,echo=0,link=" & Pair(0) & " pty,raw,echo=0,link=" & Pair(1))
+                AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) Socat.Kill()
+                Dim Deadline As Date = Now.AddSeconds(10)
+                Do Until File.Exists(Pair(0)) And File.Exists(Pair(1)) Or Now > Deadline
+                    Thread.Sleep(50)
+                Loop
+            Next
+            Line = New Controller.Controller("/tmp/tellanor-test-line")
+            Line.Start()
+        End If
+        Return Line
+    End Function
+
+    Public Function Register(ByVal Address As Integer) As Integer
+        SyncLock Device().Registers
+            Return Device().Registers(Address)
+        End SyncLock
+    End Function
+
+    Public Sub SetRegister(ByVal Address As Integer, ByVal Value As Integer)
+        SyncLock Device().Registers
+            Device().Registers(Address) = Value
+        End SyncLock
+    End Sub
+
+    ''' <summary>Disposes the main window and its port, so the next use starts the program anew.</summary>
+    Public Sub FreshMainWindow()
+        OnUi(Sub()
+                 If Forms.Form1.SerialPort1.IsOpen Then Forms.Form1.SerialPort1.Close()
+                 Forms.Form1 = Nothing
+                 Forms.CommPortDialog = Nothing
+             End Sub)
+    End Sub
+
+    Public Sub MainWindow()
+        OnUi(Sub() Forms.Form1.Show())
+    End Sub
+
+    ''' <summary>Connects the main window to the controller stand-in as a user does.</summary>
+    Public Sub Connected()
+        Device()
+        MainWindow()
+        If OnUi(Function() Forms.Form1.SCButton.Enabled) Then Exit Sub
+        File.WriteAllText(MruFile("CommPort.MRU"), TestPort & vbCrLf)
+        OnUi(Sub() Forms.CommPortDialog = Nothing)
+        Post(Sub() Forms.Form1.CommSelectButton.PerformClick())
+        WaitFor(Function() Forms.CommPortDialog.Visible)
+        OnUi(Sub() Forms.CommPortDialog.OKButton.PerformClick())
+        WaitFor(Function() Forms.Form1.SCButton.Enabled)
+    End Sub
+
+    ''' <summary>Waits until the main window has no request in flight.</summary>
+    Public Sub Settled()
+        WaitFor(Function() Forms.Form1.Q_Count = 0)
+    End Sub
+End Module
