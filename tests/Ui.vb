@@ -2,8 +2,6 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Threading
 
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Runs TellaNor's forms as the program does: all default instances on one STA thread with a
 ''' message loop, joined to the controller stand-in over a pseudo-terminal pair. The tests drive
@@ -26,40 +24,45 @@ Friend Module Ui
         Return Environment.GetFolderPath(Environment.SpecialFolder.History) & "\" & Name
     End Function
 
-    Private Sub StartUi()
-        If Pump IsNot Nothing Then Exit Sub
+    ''' <summary>Starts a thread with a message loop; the forms it opens are its own default instances.</summary>
+    Public Function NewUiThread() As Control
         Dim Ready As New ManualResetEventSlim()
+        Dim ThreadPump As Control = Nothing
         Dim UiThread As New Thread(Sub()
                                        AddHandler Application.ThreadException, Sub(s, e) Errors.Add(e.Exception)
-                                       Pump = New Control()
-                                       Pump.CreateControl()
+                                       ThreadPump = New Control()
+                                       ThreadPump.CreateControl()
                                        Ready.Set()
                                        Application.Run()
                                    End Sub) With {.IsBackground = True}
         UiThread.SetApartmentState(ApartmentState.STA)
         UiThread.Start()
         Ready.Wait()
+        Return ThreadPump
+    End Function
+
+    Private Function Target(ByVal Other As Control) As Control
+        If Other IsNot Nothing Then Return Other
+        If Pump Is Nothing Then Pump = NewUiThread()
+        Return Pump
+    End Function
+
+    Public Sub OnUi(ByVal Work As Action, Optional ByVal Other As Control = Nothing)
+        Target(Other).Invoke(Work)
     End Sub
 
-    Public Sub OnUi(ByVal Work As Action)
-        StartUi()
-        Pump.Invoke(Work)
-    End Sub
-
-    Public Function OnUi(Of T)(ByVal Work As Func(Of T)) As T
-        StartUi()
-        Return CType(Pump.Invoke(Work), T)
+    Public Function OnUi(Of T)(ByVal Work As Func(Of T), Optional ByVal Other As Control = Nothing) As T
+        Return CType(Target(Other).Invoke(Work), T)
     End Function
 
     ''' <summary>Starts work that opens a modal dialog and returns while it is open.</summary>
-    Public Sub Post(ByVal Work As Action)
-        StartUi()
-        Pump.BeginInvoke(Work)
+    Public Sub Post(ByVal Work As Action, Optional ByVal Other As Control = Nothing)
+        Target(Other).BeginInvoke(Work)
     End Sub
 
-    Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 20)
+    Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 20, Optional ByVal Other As Control = Nothing)
         Dim Deadline As Date = Now.AddSeconds(Seconds)
-        Do Until OnUi(Condition)
+        Do Until OnUi(Condition, Other)
             If Errors.Count > 0 Then Throw New Exception("The program failed", Errors(0))
             If Now > Deadline Then Throw New TimeoutException("Waited in vain; open: " & OnUi(Function() String.Join(", ", Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).Select(Function(f) f.GetType().Name & " " & If(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f), f.Text)))))
             Thread.Sleep(50)
@@ -72,13 +75,15 @@ Friend Module Ui
 
     ''' <summary>Waits for a message box, closes it with Result and returns its text.</summary>
     Public Function Answer(Optional ByVal Result As DialogResult = DialogResult.OK) As String
-        WaitFor(Function() OpenForm("MessageBoxForm") IsNot Nothing)
-        Return OnUi(Function()
-                        Dim Box As Form = OpenForm("MessageBoxForm")
-                        Dim Text As String = CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
-                        Box.DialogResult = Result
-                        Return Text
-                    End Function)
+        Dim Text As String = MessageText()
+        OnUi(Sub() OpenForm("MessageBoxForm").DialogResult = Result)
+        Return Text
+    End Function
+
+    ''' <summary>Waits for a message box and returns its text, leaving it open.</summary>
+    Public Function MessageText(Optional ByVal Other As Control = Nothing) As String
+        WaitFor(Function() OpenForm("MessageBoxForm") IsNot Nothing, 20, Other)
+        Return OnUi(Function() CStr(OpenForm("MessageBoxForm").GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(OpenForm("MessageBoxForm"))), Other)
     End Function
 
     ''' <summary>Waits for a file dialog and picks FileName in it, or cancels it for Nothing.</summary>
@@ -101,8 +106,10 @@ Friend Module Ui
         If Line Is Nothing Then
             Dim Pairs = {({TestPort, "/tmp/tellanor-test-line"}), ({SilentPort, "/tmp/tellanor-silent-line"})}
             For Each Pair In Pairs
+                File.Delete(Pair(0))
+                File.Delete(Pair(1))
                 Dim Socat As Process = Process.Start("socat", "pty,raw,echo=0,link=" & Pair(0) & " pty,raw,echo=0,link=" & Pair(1))
-                AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) Socat.Kill()
+                AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e) Socat.Kill()
                 Dim Deadline As Date = Now.AddSeconds(10)
                 Do Until File.Exists(Pair(0)) And File.Exists(Pair(1)) Or Now > Deadline
                     Thread.Sleep(50)
