@@ -187,4 +187,49 @@ Public Class ControllerLinkTests
         Assert.Equal({31, 253}, {Register(&H2A), Register(&H0)})
         WaitFor(Function() Forms.Form1.GetValue("SV") = 25.3)
     End Sub
+
+    ''' <summary>Hands one chunk to DataReceived2 as SerialPort1_DataReceived does, with PV at the head of the queue.</summary>
+    Private Sub Feed(ByVal ParamArray Chunk As Byte())
+        OnUi(Sub()
+                 Dim Main = Forms.Form1
+                 Main.Q_Count = 1
+                 Main.Q_ID(1) = "PV"
+                 Main.inBytes = Chunk.Concat({CByte(0)}).ToArray()
+                 Main.DataReceived2()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RepliesAreAssembledAcrossChunksAndDecodedWithTheirSign()
+        FreshMainWindow()
+        MainWindow()
+        OnUi(Sub() Forms.Form1.SetValue("DP", 31))
+        Feed(1, 3, 0)
+        Feed(2, 9, &HE2, 0, 0)
+        Assert.Equal(253.0, OnUi(Function() Forms.Form1.GetValue("PV")))
+        Feed(1, 3, 0, 4, 0, &H64)
+        Feed(0, 0, 0, 0)
+        Assert.Equal(10.0, OnUi(Function() Forms.Form1.GetValue("PV")))
+        Feed(1, 3, 0, 2, &HFF, &HF6, 0, 0)
+        Assert.Equal(-1.0, OnUi(Function() Forms.Form1.GetValue("PV")))
+        Feed(1, 3, 0, 2, &H80, 0, 0, 0)
+        Assert.Equal(3276.8, OnUi(Function() Forms.Form1.GetValue("PV")))
+        Feed(1, 6, 0, 2, 0, 4, 0, 0)
+        Feed(&HFF, 3, 0, 2, 0, 9, 0, 0)
+        Assert.Equal(3276.8, OnUi(Function() Forms.Form1.GetValue("PV")))
+        Assert.Equal(1, OnUi(Function() Forms.Form1.Q_Count))
+    End Sub
+
+    <Fact>
+    Public Sub ValuesAreFramedHighByteFirstWithTheModbusCrcLowByteFirst()
+        OnUi(Sub()
+                 Dim Main = Forms.Form1
+                 Assert.Equal({1, 44}, Main.Int2Bin(300).Select(Function(c) AscW(c)))
+                 Assert.Equal({0, 7}, Main.Int2Bin(7).Select(Function(c) AscW(c)))
+                 Assert.Equal({255, 255}, Main.Int2Bin(-1).Select(Function(c) AscW(c)))
+                 Assert.Equal({255, 246}, Main.Int2Bin(-10).Select(Function(c) AscW(c)))
+                 Assert.Equal({&HC4, &HB}, Main.CalcCRC(New Byte() {1, 3, 0, 0, 0, 2, 0, 0}).Take(2).Select(Function(b) CInt(b)))
+                 Assert.Equal({&H29, &HC9}, Main.CalcCRC(New Byte() {1, 6, 0, 2, 0, 4, 0, 0}).Take(2).Select(Function(b) CInt(b)))
+             End Sub)
+    End Sub
 End Class
