@@ -218,6 +218,7 @@ Public Class ControllerLinkTests
         Feed(&HFF, 3, 0, 2, 0, 9, 0, 0)
         Assert.Equal(3276.8, OnUi(Function() Forms.Form1.GetValue("PV")))
         Assert.Equal(1, OnUi(Function() Forms.Form1.Q_Count))
+        FreshMainWindow()
     End Sub
 
     <Fact>
