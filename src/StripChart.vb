@@ -53,6 +53,7 @@ Public Class StripChart
     End Sub
 
     Private Sub PictureBox1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
+        e.Graphics.SetClip(PictureBox1.ClientRectangle)
         Form1.DrawStripChart(e.Graphics, 2)
     End Sub
 

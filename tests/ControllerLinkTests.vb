@@ -107,6 +107,12 @@ Public Class ControllerLinkTests
                  Assert.True(Red > 0 And Green > 0, "red " & Red & " green " & Green)
              End Sub)
         WaitFor(Function() Forms.Form1.GetValue("PV") > 30)
+        Post(Sub()
+                 Forms.Form1.PictureBox2.Invalidate(New Rectangle(0, 0, 40, 10))
+                 Forms.Form1.PictureBox2.Update()
+             End Sub)
+        Thread.Sleep(300)
+        Assert.Equal(0, OnUi(Function() Application.OpenForms.Cast(Of Form)().Count(Function(f) f.GetType().Name = "MessageBoxForm")))
     End Sub
 
     <Fact>

@@ -86,4 +86,27 @@ Public Class MainWindowTests
                  Assert.True(Forms.Form1.Enabled)
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub RestartChartClearsTheSamplesAndTheTimeLine()
+        Connected()
+        WaitFor(Function() Forms.Form1.MyData.Count > 1)
+        OnUi(Sub()
+                 Forms.Form1.ReStartButton.PerformClick()
+                 Assert.Empty(Forms.Form1.MyData)
+                 Assert.InRange(Forms.Form1.RampSoakStartTime, Now.AddSeconds(-5), Now)
+             End Sub)
+        WaitFor(Function() Forms.Form1.MyData.Count > 0 AndAlso Forms.Form1.MyData(0).TheTime = 1)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsItsTextAndExitClosesTheProgram()
+        MainWindow()
+        Dim Main As TellaNor.Form1 = OnUi(Function() Forms.Form1)
+        Post(Sub() Forms.Form1.ToolStripTextBox1.PerformClick())
+        Assert.StartsWith("TellaNor v1.0", Answer())
+        OnUi(Sub() Forms.Form1.ExitToolStripMenuItem.PerformClick())
+        WaitFor(Function() Main.IsDisposed Or Not Main.Visible)
+        OnUi(Sub() If Main.SerialPort1.IsOpen Then Main.SerialPort1.Close())
+    End Sub
 End Class

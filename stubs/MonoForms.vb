@@ -7,8 +7,15 @@ Imports System.Reflection
 Partial Public Class Form1
     Private Shared ReadOnly DisabledByDialog As FieldInfo = GetType(Form).GetField("disabled_by_showdialog", BindingFlags.Instance Or BindingFlags.NonPublic)
 
-    Private Sub Form1_WatchDialogs(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form1_MonoFixes(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AddHandler Application.Idle, AddressOf EnableAfterHiddenDialog
+        RemoveHandler PictureBox2.Paint, AddressOf PictureBox2_Paint
+        AddHandler PictureBox2.Paint, AddressOf PictureBox2_WholeClip
+        AddHandler PictureBox2.Paint, AddressOf PictureBox2_Paint
+    End Sub
+
+    Private Sub PictureBox2_WholeClip(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        e.Graphics.SetClip(PictureBox2.ClientRectangle)
     End Sub
 
     Private Sub EnableAfterHiddenDialog(ByVal sender As Object, ByVal e As System.EventArgs)
