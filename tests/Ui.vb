@@ -99,6 +99,8 @@ Friend Module Ui
                      Buttons.First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
                  End If
              End Sub)
+        WaitFor(Function() OpenForm("DialogForm") Is Nothing)
+        OnUi(Sub() Application.DoEvents())
     End Sub
 
     ''' <summary>The controller stand-in, on the far end of TestPort; SilentPort has nobody there.</summary>
