@@ -30,3 +30,28 @@ Partial Public Class Form1
         Next
     End Sub
 End Class
+
+Partial Public Class RampSoak
+    Private ReadOnly CellValues As New Dictionary(Of Point, Object)
+    Private GridEventsOnChange As Boolean
+
+    ' Handles MyBase events are joined before InitializeComponent, so this runs while it builds the form.
+    Private Sub RampSoak_GridEventsOnChange(ByVal sender As Object, ByVal e As ControlEventArgs) Handles MyBase.ControlAdded
+        If GridEventsOnChange OrElse DG Is Nothing Then Exit Sub
+        GridEventsOnChange = True
+        RemoveHandler DG.CellValueChanged, AddressOf DG_CellValueChanged
+        AddHandler DG.CellValueChanged, AddressOf DG_CellValueChangedOnChange
+    End Sub
+
+    Private Sub DG_CellValueChangedOnChange(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
+            Dim Cell As New Point(e.ColumnIndex, e.RowIndex)
+            Dim Previous As Object = Nothing
+            Dim Value As Object = DG.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+            CellValues.TryGetValue(Cell, Previous)
+            If Object.Equals(Previous, Value) Then Exit Sub
+            CellValues(Cell) = Value
+        End If
+        DG_CellValueChanged(sender, e)
+    End Sub
+End Class

@@ -63,7 +63,11 @@ Friend Module Ui
     Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 20, Optional ByVal Other As Control = Nothing)
         Dim Deadline As Date = Now.AddSeconds(Seconds)
         Do Until OnUi(Condition, Other)
-            If Errors.Count > 0 Then Throw New Exception("The program failed", Errors(0))
+            If Errors.Count > 0 Then
+                Dim Failure As Exception = Errors(0)
+                Errors.Clear()
+                Throw New Exception("The program failed", Failure)
+            End If
             If Now > Deadline Then Throw New TimeoutException("Waited in vain; open: " & OnUi(Function() String.Join(", ", Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).Select(Function(f) f.GetType().Name & " " & If(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f), f.Text)))))
             Thread.Sleep(50)
         Loop

@@ -44,8 +44,8 @@ Public Class Controller
             Registers(4 + PidSet * 6) = 240
             Registers(5 + PidSet * 6) = 60
         Next
-        For ProgStep = 0 To 7       ' RT, SP, ST, SF, LN: NEXT, with END on the last step
-            Registers(&H38 + ProgStep * 5) = 250
+        For ProgStep = 0 To 7       ' RT, SP, ST, SF, LN: 30.0 to 65.0, NEXT, END on the last step
+            Registers(&H38 + ProgStep * 5) = 300 + 50 * ProgStep
             Registers(&H3A + ProgStep * 5) = If(ProgStep = 7, 52, 54)
         Next
         Registers(&H1000) = CInt(Temperature * 10)
