@@ -81,6 +81,8 @@ Friend Module Ui
     Public Function Answer(Optional ByVal Result As DialogResult = DialogResult.OK) As String
         Dim Text As String = MessageText()
         OnUi(Sub() OpenForm("MessageBoxForm").DialogResult = Result)
+        WaitFor(Function() OpenForm("MessageBoxForm") Is Nothing)
+        OnUi(Sub() Application.DoEvents())
         Return Text
     End Function
 
@@ -142,6 +144,9 @@ Friend Module Ui
     ''' <summary>Disposes the main window and its port, so the next use starts the program anew.</summary>
     Public Sub FreshMainWindow()
         OnUi(Sub()
+                 For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                     If Open IsNot Forms.Form1 Then Open.Hide()
+                 Next
                  If Forms.Form1.SerialPort1.IsOpen Then Forms.Form1.SerialPort1.Close()
                  Forms.Form1 = Nothing
                  Forms.CommPortDialog = Nothing
