@@ -10,6 +10,7 @@ Public Class ControllerLinkTests
         Device()
         SetRegister(&H2, 0)
         SetRegister(&H2D, 3500)
+        SetRegister(&H28, 23)
         FreshMainWindow()
         MainWindow()
         File.WriteAllText(MruFile("CommPort.MRU"), TestPort & vbCrLf)

@@ -9,7 +9,7 @@ Public Class DataLogTests
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "tellanor-log-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         Dim LogFile As String = Path.Combine(Folder, "run.csv")
-        Connected()
+        FreshlyConnected()
         Post(Sub() Forms.Form1.DLButton.PerformClick())
         WaitFor(Function() Forms.DataLog.Visible)
         Dim Before As String = OnUi(Function() Forms.DataLog.MyFileName)

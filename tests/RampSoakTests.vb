@@ -14,8 +14,7 @@ Public Class RampSoakTests
     End Sub
 
     Private Sub OpenRampSoak()
-        Connected()
-        Settled()
+        FreshlyConnected()
         OnUi(Sub() Forms.Form1.RSButton.PerformClick())
         WaitFor(Function() Forms.RampSoak.Visible And Forms.Form1.Q_Count = 0)
     End Sub

@@ -80,8 +80,9 @@ Friend Module Ui
     ''' <summary>Waits for a message box, closes it with Result and returns its text.</summary>
     Public Function Answer(Optional ByVal Result As DialogResult = DialogResult.OK) As String
         Dim Text As String = MessageText()
-        OnUi(Sub() OpenForm("MessageBoxForm").DialogResult = Result)
-        WaitFor(Function() OpenForm("MessageBoxForm") Is Nothing)
+        Dim Box As Form = OnUi(Function() OpenForm("MessageBoxForm"))
+        Post(Sub() Box.DialogResult = Result)
+        WaitFor(Function() Not Box.Visible)
         OnUi(Sub() Application.DoEvents())
         Return Text
     End Function
@@ -162,12 +163,27 @@ Friend Module Ui
         Device()
         MainWindow()
         If OnUi(Function() Forms.Form1.SCButton.Enabled) Then Exit Sub
+        If OnUi(Function() Not Forms.Form1.CommSelectButton.Enabled) Then
+            FreshMainWindow()
+            MainWindow()
+        End If
         File.WriteAllText(MruFile("CommPort.MRU"), TestPort & vbCrLf)
         OnUi(Sub() Forms.CommPortDialog = Nothing)
         Post(Sub() Forms.Form1.CommSelectButton.PerformClick())
         WaitFor(Function() Forms.CommPortDialog.Visible)
         OnUi(Sub() Forms.CommPortDialog.OKButton.PerformClick())
         WaitFor(Function() Forms.Form1.SCButton.Enabled)
+    End Sub
+
+    ''' <summary>Starts the program anew and connects it to an idle controller.</summary>
+    Public Sub FreshlyConnected()
+        Device()
+        SetRegister(&H2, 0)
+        SetRegister(&H1003, 0)
+        SetRegister(&H2A, 31)
+        FreshMainWindow()
+        Connected()
+        Settled()
     End Sub
 
     ''' <summary>Waits until the main window has no request in flight.</summary>

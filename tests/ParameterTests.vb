@@ -1,0 +1,103 @@
+Imports System.IO
+Imports System.Threading
+
+''' <summary>The File menu's parameter transfers, the clone, and the sensor type.</summary>
+Public Class ParameterTests
+
+    Private Function SavedParameters() As String
+        Dim Atec As String = Path.Combine(Path.GetTempPath(), "tellanor-" & Guid.NewGuid().ToString("N") & ".ATEC")
+        Post(Sub() Forms.Form1.SaveParamete4resToFileToolStripMenuItem.PerformClick())
+        ChooseFile(Atec)
+        Assert.Equal("Parameters saved to file.", Answer())
+        Return Atec
+    End Function
+
+    Private Sub Replace(ByVal Atec As String, ByVal Key As String, ByVal Value As String)
+        File.WriteAllLines(Atec, File.ReadAllLines(Atec).Select(Function(l) If(l.StartsWith(Key & "="), Key & "=" & Value, l)))
+    End Sub
+
+    <Fact>
+    Public Sub ParametersAreSavedToAFileAndLoadedBack()
+        FreshlyConnected()
+        SetRegister(&H9, 123)
+        OnUi(Sub() Forms.Form1.ReadRequest("PB2"))
+        Settled()
+        Dim Atec As String = SavedParameters()
+        Dim Lines As String() = File.ReadAllLines(Atec)
+        Assert.Equal("DALMEVEX=1.0", Lines(0))
+        Assert.Contains("PB2=12.3", Lines)
+        Assert.Contains("DP=31", Lines)
+        Replace(Atec, "PB2", "33.3")
+        Replace(Atec, "SV", "45.0")
+        Post(Sub() Forms.Form1.ToolStripMenuItem1.PerformClick())
+        ChooseFile(Atec)
+        Assert.Equal("All parameters read from file.", Answer())
+        Assert.Equal(33.3, OnUi(Function() Forms.Form1.GetValue("PB2")))
+        WaitFor(Function() Register(&H0) = 450)
+        Post(Sub() Forms.Form1.ToolStripMenuItem1.PerformClick())
+        ChooseFile(Nothing)
+        Thread.Sleep(300)
+        OnUi(Sub() Assert.True(Forms.SaveAll.CancelFlag))
+        File.Delete(Atec)
+    End Sub
+
+    <Fact>
+    Public Sub ParametersAreLoadedFromAndSavedToTheController()
+        FreshlyConnected()
+        SetRegister(&H15, 555)
+        Post(Sub() Forms.Form1.ToolStripMenuItem2.PerformClick())
+        Assert.Equal("All parameters loaded from controller.", Answer())
+        OnUi(Sub()
+                 Assert.Equal(55.5, Forms.Form1.GetValue("PB4"))
+                 Assert.True(Forms.Form1.SCButton.Enabled And Forms.Form1.RSButton.Enabled)
+                 Forms.Form1.SetValue("TI2", 321)
+             End Sub)
+        Post(Sub() Forms.Form1.SaveParametersToControllerToolStripMenuItem.PerformClick())
+        Assert.Equal("All parameters saved to controller.", Answer())
+        Assert.Equal({321, 555}, {Register(&HA), Register(&H15)})
+    End Sub
+
+    <Fact>
+    Public Sub CloneLoadsAFileAndSavesItToTheController()
+        FreshlyConnected()
+        Dim Atec As String = SavedParameters()
+        Replace(Atec, "PB1", "22.2")
+        Replace(Atec, "TD3", "17")
+        Post(Sub() Forms.Form1.ToolStripMenuItem4.PerformClick())
+        ChooseFile(Atec)
+        Assert.Equal("File transfer to controller completed.", Answer())
+        Assert.Equal({222, 17}, {Register(&H3), Register(&H11)})
+        OnUi(Sub()
+                 Assert.True(Forms.Form1.Enabled And Forms.Form1.Timer1.Enabled)
+                 Assert.Equal("22.2", Forms.AutoTune.tbPB1.Text)
+             End Sub)
+        File.Delete(Atec)
+    End Sub
+
+    <Fact>
+    Public Sub ANewSensorTypeIsWrittenOnlyAfterConfirmation()
+        FreshlyConnected()
+        SetRegister(&H28, 23)
+        OnUi(Sub() Forms.Form1.ReadRequest("TYPE"))
+        Settled()
+        Post(Sub() Forms.Form1.SensorTypeToolStripMenuItem.PerformClick())
+        WaitFor(Function() Forms.Sensor.Visible)
+        OnUi(Sub()
+                 Assert.True(Forms.Sensor.RadioButton2.Checked)
+                 Forms.Sensor.RadioButton3.Checked = True
+             End Sub)
+        Post(Sub() Forms.Sensor.OkButton.PerformClick())
+        Assert.StartsWith("Change sensor type from K to T.", Answer(DialogResult.Cancel))
+        WaitFor(Function() Not Forms.Sensor.Visible And Forms.Form1.Enabled)
+        Assert.Equal(23, Register(&H28))
+
+        Post(Sub() Forms.Form1.SensorTypeToolStripMenuItem.PerformClick())
+        WaitFor(Function() Forms.Sensor.Visible)
+        OnUi(Sub() Forms.Sensor.RadioButton1.Checked = True)
+        Post(Sub() Forms.Sensor.OkButton.PerformClick())
+        Assert.StartsWith("Change sensor type from K to J.", Answer())
+        Assert.Equal("Temperature sensor Type Changed", Answer())
+        Assert.Equal(22, Register(&H28))
+        Assert.Equal(22.0, OnUi(Function() Forms.Form1.GetValue("TYPE")))
+    End Sub
+End Class
