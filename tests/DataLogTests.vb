@@ -45,6 +45,7 @@ Public Class DataLogTests
         Assert.Equal(" 0", Rows(0)(0))
         Assert.Equal(Lines, File.ReadAllLines(Path.Combine(Folder, "run(1).csv")))
         OnUi(Sub() Assert.True(Forms.Form1.DLStartButton.Enabled And Not Forms.Form1.DLStopButton.Enabled))
+        Directory.Delete(Folder, True)
     End Sub
 
     <Fact>
@@ -62,5 +63,6 @@ Public Class DataLogTests
              End Sub)
         Assert.Equal("now", File.ReadAllText(Path.Combine(Folder, "run(3).csv")))
         Assert.Equal("first", File.ReadAllText(Path.Combine(Folder, "run(1).csv")))
+        Directory.Delete(Folder, True)
     End Sub
 End Class
