@@ -1,7 +1,14 @@
-' Mono only, compiled into TellaNor off Windows beside the serial-port stand-in. Under Mono a dialog
-' that ends ShowDialog by hiding itself (CommPortDialog, DataLog, StripChart, SaveAll and Sensor
-' do) leaves the forms it disabled for ShowDialog disabled, where Windows enables them again. Once
-' such a dialog is hidden, this enables those forms as Windows would.
+' Mono only, compiled into TellaNor off Windows beside the serial-port stand-in. It works around
+' three ways Mono's Windows Forms part from Windows:
+' - A dialog that ends ShowDialog by hiding itself (CommPortDialog, DataLog, StripChart, SaveAll and
+'   Sensor do) leaves the forms it disabled for ShowDialog disabled, where Windows enables them
+'   again. Once such a dialog is hidden, this enables those forms as Windows would.
+' - Under X without a compositor, a window that uncovers part of the strip chart repaints only that
+'   part, and DrawStripChart sizes the chart from the clip. The clip is widened to the whole box
+'   before Form1's own Paint handler draws, as a composited Windows desktop repaints it.
+' - DataGridView raises CellValueChanged whenever a cell's Value is set, where Windows raises it only
+'   when the value changes; RampSoak.UpdateDisplay, which sets every cell from within that handler,
+'   then never ends. RampSoak's handler is called here only on a change, as on Windows.
 Imports System.Reflection
 
 Partial Public Class Form1
