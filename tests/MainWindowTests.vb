@@ -45,7 +45,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub StripChartOkKeepsAndSavesTheSettingsAndCancelRestoresThem()
         Connected()
-        Post(Sub() Forms.Form1.SCButton.PerformClick())
+        Dim SetUp As IAsyncResult = Post(Sub() Forms.Form1.SCButton.PerformClick())
         WaitFor(Function() Forms.StripChart.Visible)
         OnUi(Sub()
                  Dim Dialog = Forms.StripChart
@@ -61,7 +61,7 @@ Public Class MainWindowTests
                  Assert.Contains(Enumerable.Range(0, Preview.Width).Select(Function(x) Preview.GetPixel(x, Preview.Height \ 2).ToArgb()), Function(c) c <> Color.White.ToArgb())
                  Dialog.OKButton.PerformClick()
              End Sub)
-        WaitFor(Function() Not Forms.StripChart.Visible And Forms.Form1.Enabled)
+        WaitFor(Function() SetUp.IsCompleted And Forms.Form1.Enabled)
         OnUi(Sub()
                  Assert.Equal({4.0, 90.0, 10.0}, {Forms.Form1.DisplayParameter.DisplayRange, Forms.Form1.DisplayParameter.YMax, Forms.Form1.DisplayParameter.YMin})
                  Assert.True(Forms.Form1.DisplayParameter.OUTLHalf)
@@ -72,14 +72,14 @@ Public Class MainWindowTests
         Assert.Contains("YMax= 90", Saved)
         Assert.Contains("OUTLHalf=True", Saved)
 
-        Post(Sub() Forms.Form1.SCButton.PerformClick())
+        SetUp = Post(Sub() Forms.Form1.SCButton.PerformClick())
         WaitFor(Function() Forms.StripChart.Visible)
         OnUi(Sub()
                  Forms.StripChart.rbRange1.Checked = True
                  Forms.StripChart.rbAuto.Checked = True
                  Forms.StripChart.CancelButton.PerformClick()
              End Sub)
-        WaitFor(Function() Not Forms.StripChart.Visible And Forms.Form1.Enabled)
+        WaitFor(Function() SetUp.IsCompleted And Forms.Form1.Enabled)
         OnUi(Sub()
                  Assert.Equal(4, Forms.Form1.DisplayParameter.DisplayRange)
                  Assert.False(Forms.Form1.DisplayParameter.AutoDefined)

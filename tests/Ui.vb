@@ -55,10 +55,13 @@ Friend Module Ui
         Return CType(Target(Other).Invoke(Work), T)
     End Function
 
-    ''' <summary>Starts work that opens a modal dialog and returns while it is open.</summary>
-    Public Sub Post(ByVal Work As Action, Optional ByVal Other As Control = Nothing)
-        Target(Other).BeginInvoke(Work)
-    End Sub
+    ''' <summary>
+    ''' Starts work that opens a modal dialog and returns while it is open. Mono hides a dialog before
+    ''' its ShowDialog returns, so what the caller does after it is seen once the result IsCompleted.
+    ''' </summary>
+    Public Function Post(ByVal Work As Action, Optional ByVal Other As Control = Nothing) As IAsyncResult
+        Return Target(Other).BeginInvoke(Work)
+    End Function
 
     Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 20, Optional ByVal Other As Control = Nothing)
         Dim Deadline As Date = Now.AddSeconds(Seconds)
