@@ -13,6 +13,7 @@ Imports System.Reflection
 
 Partial Public Class Form1
     Private Shared ReadOnly DisabledByDialog As FieldInfo = GetType(Form).GetField("disabled_by_showdialog", BindingFlags.Instance Or BindingFlags.NonPublic)
+    Private Shared ReadOnly DefaultInstances As FieldInfo() = GetType(My.MyProject.MyForms).GetFields()
 
     Private Sub Form1_MonoFixes(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AddHandler Application.Idle, AddressOf EnableAfterHiddenDialog
@@ -26,7 +27,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub EnableAfterHiddenDialog(ByVal sender As Object, ByVal e As System.EventArgs)
-        For Each Field As FieldInfo In My.Forms.GetType().GetFields()
+        For Each Field As FieldInfo In DefaultInstances
             Dim Dialog As Form = TryCast(Field.GetValue(My.Forms), Form)
             If Dialog Is Nothing OrElse Dialog.Visible OrElse Dialog.IsDisposed Then Continue For
             Dim Disabled As ArrayList = CType(DisabledByDialog.GetValue(Dialog), ArrayList)
