@@ -67,7 +67,7 @@ Public Class AutoTuneTests
 
     <Fact>
     Public Sub PidFilesAreSavedAndLoadedBackAndTheInstructionsShow()
-        Dim PidFile As String = Path.Combine(Path.GetTempPath(), "tellanor-" & Guid.NewGuid().ToString("N") & ".pid")
+        Dim PidFile As String = TempPath(".pid")
         OpenAutoTune()
         OnUi(Sub()
                  Edit("tbPB3", "42.5")

@@ -6,7 +6,7 @@ Public Class DataLogTests
 
     <Fact>
     Public Sub DataLogWritesHeaderRowsPauseLinesAndKeepsANumberedCopy()
-        Dim Folder As String = Path.Combine(Path.GetTempPath(), "tellanor-log-" & Guid.NewGuid().ToString("N"))
+        Dim Folder As String = TempPath("-log")
         Directory.CreateDirectory(Folder)
         Dim LogFile As String = Path.Combine(Folder, "run.csv")
         FreshlyConnected()
@@ -51,7 +51,7 @@ Public Class DataLogTests
 
     <Fact>
     Public Sub StoppingAgainKeepsTheCopyUnderTheNextFreeNumber()
-        Dim Folder As String = Path.Combine(Path.GetTempPath(), "tellanor-log-" & Guid.NewGuid().ToString("N"))
+        Dim Folder As String = TempPath("-log")
         Directory.CreateDirectory(Folder)
         Dim LogFile As String = Path.Combine(Folder, "run.csv")
         File.WriteAllText(LogFile, "now")

@@ -5,7 +5,7 @@ Imports System.Threading
 Public Class ParameterTests
 
     Private Function SavedParameters() As String
-        Dim Atec As String = Path.Combine(Path.GetTempPath(), "tellanor-" & Guid.NewGuid().ToString("N") & ".ATEC")
+        Dim Atec As String = TempPath(".ATEC")
         Post(Sub() Forms.Form1.SaveParamete4resToFileToolStripMenuItem.PerformClick())
         ChooseFile(Atec)
         Assert.Equal("Parameters saved to file.", Answer())

@@ -47,7 +47,7 @@ Public Class RampSoakTests
 
     <Fact>
     Public Sub TheProgramIsSavedToAndLoadedFromAPcFile()
-        Dim Program As String = Path.Combine(Path.GetTempPath(), "tellanor-" & Guid.NewGuid().ToString("N") & ".srp")
+        Dim Program As String = TempPath(".srp")
         OpenRampSoak()
         OnUi(Sub()
                  SetStep(0, "60", "10", "20", 54, "1")

@@ -20,6 +20,11 @@ Friend Module Ui
         End Get
     End Property
 
+    ''' <summary>A new name in the temporary folder, ending in Suffix.</summary>
+    Public Function TempPath(ByVal Suffix As String) As String
+        Return Path.Combine(Path.GetTempPath(), "tellanor-" & Guid.NewGuid().ToString("N") & Suffix)
+    End Function
+
     Public Function MruFile(ByVal Name As String) As String
         Return Environment.GetFolderPath(Environment.SpecialFolder.History) & "\" & Name
     End Function
