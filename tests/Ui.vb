@@ -110,6 +110,10 @@ Friend Module Ui
                  If FileName Is Nothing Then
                      Buttons.First(Function(b) b.Text = "Cancel").PerformClick()
                  Else
+                     ' Into the file's folder first, as a user would: Mono refuses a name while the
+                     ' folder it remembers from an earlier run no longer exists.
+                     Dim View As Control = Dialog.Controls.Cast(Of Control)().First(Function(c) c.GetType().Name = "MWFFileView")
+                     View.GetType().GetMethod("ChangeDirectory", {GetType(Object), GetType(String)}).Invoke(View, {Nothing, Path.GetDirectoryName(FileName)})
                      Dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
                      Buttons.First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
                  End If
