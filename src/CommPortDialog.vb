@@ -33,16 +33,18 @@ Public Class CommPortDialog
             ' Hiding, unlike closing, skips FormClosed, so CommPortName survives.
             Me.Hide()
         Catch ex As Exception
-            ' Timer1 pauses around each message box so ticks wait for the user.
+            ' Timer1 pauses around each message box so ticks wait for the user, then goes back
+            ' as it was: before COMPLETEINIT it is off.
+            Dim TimerWasEnabled As Boolean = Form1.Timer1.Enabled
             Form1.Timer1.Enabled = False
             MsgBox(ex.Message)
-            Form1.Timer1.Enabled = True
+            Form1.Timer1.Enabled = TimerWasEnabled
             Dim ErrorMsg As String = "TellaNor: Unable to communicate with the controller."
             ErrorMsg = ErrorMsg & vbCrLf & "The device may be turned off."
             ErrorMsg = ErrorMsg & vbCrLf & vbCrLf & "Turn the device on and click 'OK' again."
             Form1.Timer1.Enabled = False
             MsgBox(ErrorMsg)
-            Form1.Timer1.Enabled = True
+            Form1.Timer1.Enabled = TimerWasEnabled
             ' A failed test clears the name and keeps the dialog open for retry.
             Form1.CommPortName = ""
             Exit Sub

@@ -688,6 +688,7 @@ Partial Public Class Form1
                 ' CompleteInit runs before the confirmation, so the main window already reflects
                 ' the saved parameters when the message box appears.
                 CompleteInit()
+                Timer1.Enabled = False   ' prevents further 'PV, TUNT, etc requests while  in MsgBox
                 MsgBox("All parameters saved to controller.", MsgBoxStyle.OkOnly, "TellaNor - Save Parameters to Controller")
                 Timer1.Enabled = True
             Case "CHANGESENSOR"

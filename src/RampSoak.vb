@@ -880,7 +880,7 @@ Public Class RampSoak
         HiSP = LowSP
 
 
-        For i = 1 To 7
+        For i = 0 To 7
             TempVal = Form1.RampSoakProg(i).SP
             If LowSP > TempVal Then LowSP = TempVal
             If HiSP < TempVal Then HiSP = TempVal
@@ -888,8 +888,9 @@ Public Class RampSoak
 
         ' Maps set points onto the picture with 20 pixels spare at top and bottom, higher values
         ' higher up. Example: height 72, LowSP 20 and HiSP 120 give Slope -0.32, so 120 draws at y
-        ' 20 and 20 at y 52.
+        ' 20 and 20 at y 52. A program whose set points all equal SV gets Slope 0: flat lines.
         Slope = -(height - 20 - 20) / (HiSP - LowSP) 'reverses Y-axis so 100 is at the top. Leave a 20-pixel offset at the top and bottom for scaling.
+        If HiSP = LowSP Then Slope = 0
 
         'First, left-hand side.
         If Index > 0 Then

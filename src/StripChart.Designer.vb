@@ -69,6 +69,7 @@ Partial Class StripChart
         Me.rbRange0.AutoSize = True
         Me.rbRange0.Location = New System.Drawing.Point(10, 20)
         Me.rbRange0.Name = "rbRange0"
+        Me.rbRange0.Size = New System.Drawing.Size(69, 17)
         Me.rbRange0.TabIndex = 0
         Me.rbRange0.Tag = "0"
         Me.rbRange0.Text = "2 minutes"
@@ -78,6 +79,7 @@ Partial Class StripChart
         Me.rbRange1.AutoSize = True
         Me.rbRange1.Location = New System.Drawing.Point(10, 43)
         Me.rbRange1.Name = "rbRange1"
+        Me.rbRange1.Size = New System.Drawing.Size(75, 17)
         Me.rbRange1.TabIndex = 1
         Me.rbRange1.Tag = "1"
         Me.rbRange1.Text = "10 minutes"
@@ -87,6 +89,7 @@ Partial Class StripChart
         Me.rbRange2.AutoSize = True
         Me.rbRange2.Location = New System.Drawing.Point(10, 66)
         Me.rbRange2.Name = "rbRange2"
+        Me.rbRange2.Size = New System.Drawing.Size(75, 17)
         Me.rbRange2.TabIndex = 2
         Me.rbRange2.Tag = "2"
         Me.rbRange2.Text = "30 minutes"
@@ -96,6 +99,7 @@ Partial Class StripChart
         Me.rbRange3.AutoSize = True
         Me.rbRange3.Location = New System.Drawing.Point(10, 89)
         Me.rbRange3.Name = "rbRange3"
+        Me.rbRange3.Size = New System.Drawing.Size(54, 17)
         Me.rbRange3.TabIndex = 3
         Me.rbRange3.Tag = "3"
         Me.rbRange3.Text = "1 hour"
@@ -105,6 +109,7 @@ Partial Class StripChart
         Me.rbRange4.AutoSize = True
         Me.rbRange4.Location = New System.Drawing.Point(10, 112)
         Me.rbRange4.Name = "rbRange4"
+        Me.rbRange4.Size = New System.Drawing.Size(59, 17)
         Me.rbRange4.TabIndex = 4
         Me.rbRange4.Tag = "4"
         Me.rbRange4.Text = "2 hours"
@@ -114,6 +119,7 @@ Partial Class StripChart
         Me.rbRange5.AutoSize = True
         Me.rbRange5.Location = New System.Drawing.Point(10, 135)
         Me.rbRange5.Name = "rbRange5"
+        Me.rbRange5.Size = New System.Drawing.Size(59, 17)
         Me.rbRange5.TabIndex = 5
         Me.rbRange5.Tag = "5"
         Me.rbRange5.Text = "4 hours"
@@ -123,6 +129,7 @@ Partial Class StripChart
         Me.rbRange6.AutoSize = True
         Me.rbRange6.Location = New System.Drawing.Point(10, 158)
         Me.rbRange6.Name = "rbRange6"
+        Me.rbRange6.Size = New System.Drawing.Size(62, 17)
         Me.rbRange6.TabIndex = 6
         Me.rbRange6.Tag = "6"
         Me.rbRange6.Text = "All data"
@@ -145,6 +152,7 @@ Partial Class StripChart
         Me.rbAuto.AutoSize = True
         Me.rbAuto.Location = New System.Drawing.Point(10, 20)
         Me.rbAuto.Name = "rbAuto"
+        Me.rbAuto.Size = New System.Drawing.Size(72, 17)
         Me.rbAuto.TabIndex = 0
         Me.rbAuto.Text = "Automatic"
         '
@@ -153,6 +161,7 @@ Partial Class StripChart
         Me.rbUser.AutoSize = True
         Me.rbUser.Location = New System.Drawing.Point(10, 43)
         Me.rbUser.Name = "rbUser"
+        Me.rbUser.Size = New System.Drawing.Size(143, 17)
         Me.rbUser.TabIndex = 1
         Me.rbUser.Text = "User defined, max / min:"
         '
@@ -189,6 +198,7 @@ Partial Class StripChart
         Me.CheckBox1.CheckState = System.Windows.Forms.CheckState.Checked
         Me.CheckBox1.Location = New System.Drawing.Point(10, 20)
         Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(75, 17)
         Me.CheckBox1.TabIndex = 0
         Me.CheckBox1.Text = "Show load"
         '
@@ -198,6 +208,7 @@ Partial Class StripChart
         Me.rbOutputShort.Checked = True
         Me.rbOutputShort.Location = New System.Drawing.Point(10, 45)
         Me.rbOutputShort.Name = "rbOutputShort"
+        Me.rbOutputShort.Size = New System.Drawing.Size(50, 17)
         Me.rbOutputShort.TabIndex = 1
         Me.rbOutputShort.Text = "Short"
         '
@@ -206,6 +217,7 @@ Partial Class StripChart
         Me.rbOutputHalf.AutoSize = True
         Me.rbOutputHalf.Location = New System.Drawing.Point(80, 45)
         Me.rbOutputHalf.Name = "rbOutputHalf"
+        Me.rbOutputHalf.Size = New System.Drawing.Size(78, 17)
         Me.rbOutputHalf.TabIndex = 2
         Me.rbOutputHalf.Text = "Half height"
         '

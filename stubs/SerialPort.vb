@@ -31,6 +31,10 @@ Namespace Global.System.IO.Ports
         Private Shared Function poll(ByRef fds As PollFd, ByVal nfds As UInteger, ByVal timeout As Integer) As Integer
         End Function
 
+        <DllImport("libc", SetLastError:=True)>
+        Private Shared Function tcflush(ByVal fd As Integer, ByVal queue As Integer) As Integer
+        End Function
+
         Public Sub New(ByVal container As IContainer)
         End Sub
 
@@ -52,6 +56,8 @@ Namespace Global.System.IO.Ports
             If IsOpen Then Throw New InvalidOperationException("The port is already open.")
             InStream = New FileStream(PortName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
             OutStream = New FileStream(PortName, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+            ' A port opened on Windows starts with empty buffers: drop what already waits (TCIFLUSH).
+            tcflush(CInt(InStream.SafeFileHandle.DangerousGetHandle()), 0)
             Closing = False
             Reader = New Thread(AddressOf ReadLoop) With {.IsBackground = True}
             Reader.Start()
@@ -59,10 +65,12 @@ Namespace Global.System.IO.Ports
 
         ' The reader waits in poll with a short time-out, so Close can stop it before it takes
         ' any byte meant for the next Open.
+        ' Close gives a reader that is inside DataReceived (waiting on the thread that closes) a
+        ' second, then goes on; that reader ends once its handler returns.
         Private Sub ReadLoop()
             Dim Buffer(255) As Byte
             Dim Fd As New PollFd With {.Fd = CInt(InStream.SafeFileHandle.DangerousGetHandle()), .Events = 1}
-            Do Until Closing
+            Do Until Closing OrElse Reader IsNot Thread.CurrentThread
                 Fd.REvents = 0
                 If poll(Fd, 1, 50) > 0 AndAlso Not Closing Then
                     Dim N As Integer = InStream.Read(Buffer, 0, Buffer.Length)
@@ -81,7 +89,7 @@ Namespace Global.System.IO.Ports
         Public Sub Close()
             If Not IsOpen Then Exit Sub
             Closing = True
-            If Thread.CurrentThread IsNot Reader Then Reader.Join()
+            If Thread.CurrentThread IsNot Reader Then Reader.Join(1000)
             InStream.Dispose()
             OutStream.Dispose()
             InStream = Nothing
