@@ -52,6 +52,31 @@ Public Class ControllerLinkTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub APortThatDoesNotOpenLeavesTimer1OffAndTheDialogOpenForTheRightPort()
+        Const DeadPort As String = "/dev/ttyUSB9"
+        Device()
+        Process.Start("ln", "-sfn /tmp/tellanor-gone " & DeadPort).WaitForExit()
+        FreshMainWindow()
+        MainWindow()
+        Post(Sub() Forms.Form1.CommSelectButton.PerformClick())
+        WaitFor(Function() Forms.CommPortDialog.Visible)
+        OnUi(Sub() Forms.CommPortDialog.ComboBox1.SelectedItem = DeadPort)
+        Post(Sub() Forms.CommPortDialog.OKButton.PerformClick())
+        Answer()
+        Assert.StartsWith("TellaNor: Unable to communicate with the controller.", Answer())
+        Thread.Sleep(2500)
+        File.Delete(DeadPort)
+        OnUi(Sub()
+                 Assert.False(Forms.Form1.Timer1.Enabled)
+                 Assert.True(Forms.CommPortDialog.Visible)
+                 Assert.Equal(0, Application.OpenForms.Cast(Of Form)().Count(Function(f) f.GetType().Name = "MessageBoxForm"))
+                 Forms.CommPortDialog.ComboBox1.SelectedItem = TestPort
+                 Forms.CommPortDialog.OKButton.PerformClick()
+             End Sub)
+        WaitFor(Function() Forms.Form1.SCButton.Enabled)
+    End Sub
+
     ''' <summary>
     ''' The second tick of ErrorDetectTimer shows the message and ends the program, ending the tests
     ''' too, so the test stops the timer after its first tick.

@@ -53,8 +53,11 @@ Public Class ParameterTests
                  Forms.Form1.SetValue("TI2", 321)
              End Sub)
         Post(Sub() Forms.Form1.SaveParametersToControllerToolStripMenuItem.PerformClick())
-        Assert.Equal("All parameters saved to controller.", Answer())
+        Assert.Equal("All parameters saved to controller.", MessageText())
+        Thread.Sleep(6000)
+        Answer()
         Assert.Equal({321, 555}, {Register(&HA), Register(&H15)})
+        Settled()
     End Sub
 
     <Fact>

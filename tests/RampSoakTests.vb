@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.IO
 
 ''' <summary>The ramp/soak window, its transfers, the run on the controller, and the rules they rest on.</summary>
@@ -104,6 +105,39 @@ Public Class RampSoakTests
         WaitFor(Function() Not Forms.Form1.RampSoaking And Forms.Form1.Q_Count = 0)
         Assert.Equal(4, Register(&H2))
         Assert.Equal(0, Register(&H1003))
+    End Sub
+
+    ''' <summary>The rows of column X that DrawPB paints black for step Index on a 160 x 100 picture, inside its frame.</summary>
+    Private Function StepLineRows(ByVal Index As Integer, ByVal X As Integer) As Integer()
+        Dim Picture As New Bitmap(160, 100)
+        Using g As Graphics = Graphics.FromImage(Picture)
+            g.SetClip(New Rectangle(0, 0, 160, 100))
+            Forms.RampSoak.DrawPB(Index, g)
+        End Using
+        Return Enumerable.Range(1, 97).Where(Function(y) Picture.GetPixel(X, y).R < 60 And Picture.GetPixel(X, y).G < 60 And Picture.GetPixel(X, y).B < 60).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub StepPicturesScaleOverAllEightStepsAndDrawAFlatProgramFlat()
+        MainWindow()
+        OnUi(Sub()
+                 Dim Main = Forms.Form1
+                 Main.SetValue("SV", 25)
+                 For i = 0 To 7
+                     Main.RampSoakProg(i).SP = 25
+                     Main.RampSoakProg(i).SF = 54
+                 Next
+                 For i = 0 To 7
+                     Assert.Equal({79, 80}, StepLineRows(i, 5))
+                     Assert.Equal({79, 80}, StepLineRows(i, 155))
+                 Next
+                 Main.SetValue("SV", 20)
+                 Main.RampSoakProg(0).SP = 100
+                 For i = 1 To 7
+                     Main.RampSoakProg(i).SP = 25 + 5 * i
+                 Next
+                 Assert.Equal({20, 21}, StepLineRows(0, 155))
+             End Sub)
     End Sub
 
     <Fact>
