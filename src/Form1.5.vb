@@ -659,7 +659,9 @@ Partial Public Class Form1
                 ' transfer, whatever their previous state.
                 SVTextBox.Enabled = True
                 DegCFButton.Enabled = True
+                SCButton.Enabled = True
                 RSButton.Enabled = True
+                ReStartButton.Enabled = True
                 RSStartButton.Enabled = True
                 RSStopButton.Enabled = False
                 RSRunningButton.Enabled = False

@@ -72,6 +72,7 @@ Public Class ParameterTests
         Assert.Equal({222, 17}, {Register(&H3), Register(&H11)})
         OnUi(Sub()
                  Assert.True(Forms.Form1.Enabled And Forms.Form1.Timer1.Enabled)
+                 Assert.True(Forms.Form1.SCButton.Enabled And Forms.Form1.ReStartButton.Enabled)
                  Assert.Equal("22.2", Forms.AutoTune.tbPB1.Text)
              End Sub)
         File.Delete(Atec)
