@@ -228,7 +228,7 @@ Public Class AutoTune
         Dim MyInt As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = CDbl(MyTxt)
+        MyInt = CDbl(Val(MyTxt))
         If MyInt < 0 Then MyInt = 0
         If MyInt > 51 Then MyInt = 51
         Form1.SetValue(CtlName, MyInt)
@@ -243,7 +243,7 @@ Public Class AutoTune
         Dim MyInt As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = CDbl(MyTxt)
+        MyInt = CDbl(Val(MyTxt))
         If MyInt < 0 Then MyInt = 0
         If MyInt > 100 Then MyInt = 100
         Form1.SetValue(CtlName, MyInt)
@@ -258,7 +258,7 @@ Public Class AutoTune
         Dim LowLimit, HighLimit, oldvalue, MyInt As Double
         Dim i, j, k As Single
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = CDbl(MyTxt)
+        MyInt = CDbl(Val(MyTxt))
         LowLimit = Form1.GetValue("LOLT")
         HighLimit = Form1.GetValue("HILT")
 
@@ -550,29 +550,29 @@ Public Class AutoTune
                 streamPIDwriter.WriteLine("Version=1.0")
                 streamPIDwriter.WriteLine("")
                 streamPIDwriter.WriteLine("PB1=" & Format$(Form1.GetValue("PB1"), "#0.0"))
-                streamPIDwriter.WriteLine("TI1=" & Format$(Form1.GetValue("TI1"), "#"))
-                streamPIDwriter.WriteLine("TD1=" & Format$(Form1.GetValue("TD1"), "#"))
+                streamPIDwriter.WriteLine("TI1=" & Format$(Form1.GetValue("TI1"), "0"))
+                streamPIDwriter.WriteLine("TD1=" & Format$(Form1.GetValue("TD1"), "0"))
                 streamPIDwriter.WriteLine("MR1=" & Format$(Form1.GetValue("MR1"), "#0.0"))
                 streamPIDwriter.WriteLine("AR1=" & Format$(Form1.GetValue("AR1"), "#0.0"))
                 streamPIDwriter.WriteLine("ASP1=" & Format$(Form1.GetValue("ASP1"), "#0.0"))
                 streamPIDwriter.WriteLine("")
                 streamPIDwriter.WriteLine("PB2=" & Format$(Form1.GetValue("PB2"), "#0.0"))
-                streamPIDwriter.WriteLine("TI2=" & Format$(Form1.GetValue("TI2"), "#"))
-                streamPIDwriter.WriteLine("TD2=" & Format$(Form1.GetValue("TD2"), "#"))
+                streamPIDwriter.WriteLine("TI2=" & Format$(Form1.GetValue("TI2"), "0"))
+                streamPIDwriter.WriteLine("TD2=" & Format$(Form1.GetValue("TD2"), "0"))
                 streamPIDwriter.WriteLine("MR2=" & Format$(Form1.GetValue("MR2"), "#0.0"))
                 streamPIDwriter.WriteLine("AR2=" & Format$(Form1.GetValue("AR2"), "#0.0"))
                 streamPIDwriter.WriteLine("ASP2=" & Format$(Form1.GetValue("ASP2"), "#0.0"))
                 streamPIDwriter.WriteLine("")
                 streamPIDwriter.WriteLine("PB3=" & Format$(Form1.GetValue("PB3"), "#0.0"))
-                streamPIDwriter.WriteLine("TI3=" & Format$(Form1.GetValue("TI3"), "#"))
-                streamPIDwriter.WriteLine("TD3=" & Format$(Form1.GetValue("TD3"), "#"))
+                streamPIDwriter.WriteLine("TI3=" & Format$(Form1.GetValue("TI3"), "0"))
+                streamPIDwriter.WriteLine("TD3=" & Format$(Form1.GetValue("TD3"), "0"))
                 streamPIDwriter.WriteLine("MR3=" & Format$(Form1.GetValue("MR3"), "#0.0"))
                 streamPIDwriter.WriteLine("AR3=" & Format$(Form1.GetValue("AR3"), "#0.0"))
                 streamPIDwriter.WriteLine("ASP3=" & Format$(Form1.GetValue("ASP3"), "#0.0"))
                 streamPIDwriter.WriteLine("")
                 streamPIDwriter.WriteLine("PB4=" & Format$(Form1.GetValue("PB4"), "#0.0"))
-                streamPIDwriter.WriteLine("TI4=" & Format$(Form1.GetValue("TI4"), "#"))
-                streamPIDwriter.WriteLine("TD4=" & Format$(Form1.GetValue("TD4"), "#"))
+                streamPIDwriter.WriteLine("TI4=" & Format$(Form1.GetValue("TI4"), "0"))
+                streamPIDwriter.WriteLine("TD4=" & Format$(Form1.GetValue("TD4"), "0"))
                 streamPIDwriter.WriteLine("MR4=" & Format$(Form1.GetValue("MR4"), "#0.0"))
                 streamPIDwriter.WriteLine("AR4=" & Format$(Form1.GetValue("AR4"), "#0.0"))
                 streamPIDwriter.WriteLine("")
@@ -921,6 +921,11 @@ Public Class AutoTune
             tbHighLimit.Text = Format$(oldvalue, "#0.0")
         Else
             Form1.SetValue("HILT", newvalue)
+            ' Each band is a share of the span, so all of them follow the new limit.
+            For i As Integer = 1 To 4
+                UpdatePBand(i)
+                UpdateARBand(i)
+            Next
         End If
 
         If oldvalue <> Form1.GetValue("HILT") Then
@@ -951,6 +956,11 @@ Public Class AutoTune
             tbLowLimit.Text = Format$(oldvalue, "#0.0")
         Else
             Form1.SetValue("LOLT", newvalue)
+            ' Each band is a share of the span, so all of them follow the new limit.
+            For i As Integer = 1 To 4
+                UpdatePBand(i)
+                UpdateARBand(i)
+            Next
         End If
         If oldvalue <> Form1.GetValue("LOLT") Then
             Label21.Visible = True

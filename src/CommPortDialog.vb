@@ -14,11 +14,12 @@ Public Class CommPortDialog
         Dim MRUFn As String
         Dim SpecialDirectoryName As String
         Form1.CommPortName = ComboBox1.Text
-        Form1.SerialPort1.PortName = Form1.CommPortName
         Try
             If Form1.SerialPort1.IsOpen Then
                 Form1.SerialPort1.Close()
             End If
+            ' An open port refuses a new name, so it is named once closed.
+            Form1.SerialPort1.PortName = Form1.CommPortName
             ' Opening is the reachability test; any failure skips saving the port.
             Form1.SerialPort1.Open()
             SpecialDirectoryName = System.Environment.GetFolderPath(Environment.SpecialFolder.History)

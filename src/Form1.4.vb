@@ -360,8 +360,9 @@ Partial Public Class Form1
     End Sub
     Public Sub DataReceived2()      ' Receives incoming data from port, analyzes it
         ' Static locals keep their values between calls, so a reply split across several
-        ' DataReceived events builds up here. bBuffer has slots 0 to 20.
-        Static bBuffer(20) As Byte      ' Hold incoming characters
+        ' DataReceived events builds up here. bBuffer has slots 0 to 40, room for the 38 bytes of
+        ' a sixteen-register reply.
+        Static bBuffer(40) As Byte      ' Hold incoming characters
         Static bCount As Integer        ' Points to where to put next character
         Dim x As Integer
         Dim Temperature As Double
@@ -385,8 +386,8 @@ Partial Public Class Form1
         DebugTxt = "DataIn [" & Str(inBytes.Count - 1) & "] :"
         'Read in in the IN buffer and assembe it into a command/response in the bBuffer
         For x = 1 To inBytes.Count - 1
-            ' The store below needs bCount at 20 or less, since 20 is the last slot of bBuffer.
-            If bCount >= 20 Then
+            ' The store below needs bCount at 40 or less, since 40 is the last slot of bBuffer.
+            If bCount >= 40 Then
                 DebugTxt += Q_ID(1) + "(?)"
                 Debugger.Break()
             End If
@@ -475,8 +476,11 @@ Partial Public Class Form1
                     If Q_Count > 0 Then
                         CRC = CalcCRC(bBuffer)   'Fact checking to make sure CRC status is OK
                         CRC2 = CalcCRC(bBuffer)
-                        ' Temperature is always a whole number here, so CInt does no rounding.
-                        ProcessDataAvailable(Q_ID(1), CInt(Temperature))
+                        ' CalcCRC covers the first six bytes, the whole of a one-register reply
+                        ' (count 2), whose CRC follows in slots 6 and 7; such a reply that fails it
+                        ' is dropped. Temperature is always a whole number here, so CInt does no
+                        ' rounding.
+                        If bBuffer(3) <> 2 Or (CRC(0) = bBuffer(6) And CRC(1) = bBuffer(7)) Then ProcessDataAvailable(Q_ID(1), CInt(Temperature))
                     End If
                 End If
             End If   'if 1,3

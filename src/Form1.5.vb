@@ -90,15 +90,15 @@ Partial Public Class Form1
                 If AutoTune.Visible Then
                     If UCID = "PVOF2" Then
                         If GetDP() = 1 Then
-                            AutoTune.tbPVOF.Text = Format(MyTemp, "#0")
+                            AutoTune.tbPVOF.Text = Format(MyTemp / 10, "#0")
                         Else
-                            AutoTune.tbPVOF.Text = Format(MyTemp, "#0.0")
+                            AutoTune.tbPVOF.Text = Format(MyTemp / 10, "#0.0")
                         End If
                     Else
                         If GetDP() = 1 Then
-                            AutoTune.tbSVOF.Text = Format(MyTemp, "#0")
+                            AutoTune.tbSVOF.Text = Format(MyTemp / 10, "#0")
                         Else
-                            AutoTune.tbSVOF.Text = Format(MyTemp, "#0.0")
+                            AutoTune.tbSVOF.Text = Format(MyTemp / 10, "#0.0")
                         End If
                     End If
                 End If
@@ -405,8 +405,8 @@ Partial Public Class Form1
                     SVChanging = False
                     SetSVButton.Enabled = False
                     WriteRequest("ENAB", 0)
-                    EnableButton.Enabled = False
-                    DisableButton.Enabled = True
+                    EnableButton.Enabled = True
+                    DisableButton.Enabled = False
                 End If
                 ' This counts repeated reports during a run. It is reset to 0 whenever the value
                 ' changes below.
@@ -508,15 +508,18 @@ Partial Public Class Form1
                     Timer1.Enabled = False
                     tempstr1 = "PDA: WKERNO: " & tempstr1
                     If MyTemp = 20480 Or MyTemp = 24576 Then
-                        ' The limit text is added only for the first limit error. After that,
-                        ' IgnoreLimitFlag stays set.
+                        ' A limit error is shown, with the limit text, only the first time. After
+                        ' that, IgnoreLimitFlag stays set and the error is not shown.
                         If Not IgnoreLimitFlag Then
                             tempstr1 = tempstr1 + vbCrLf + vbCrLf + "Process Value exceeds Temperature Limit."
                             tempstr1 = tempstr1 + vbCrLf + "This error will be no longer be reported so that you can fix it."
                             tempstr1 = tempstr1 + vbCrLf + vbCrLf + "Fix in 'Autotune' window."
                             IgnoreLimitFlag = True
+                        Else
+                            tempstr1 = ""
                         End If
                     End If
+                    If tempstr1 <> "" Then MsgBox(tempstr1, MsgBoxStyle.OkOnly, "TellaNor")
                 End If
                 ' Timer1 is re-enabled after every WKERNO report, whether or not an error text was
                 ' built.

@@ -355,7 +355,7 @@ Partial Public Class Form1
 
     Public Sub SetValue(ByVal MyID As String, ByVal MyValue As Double)
         Dim I As Integer
-        For I = 1 To ID.Count - 1
+        For I = 1 To ID.Count
             If MyWriteOnly(I - 1) = False Then
                 If ID(I - 1).Equals(MyID) Then
                     ID_Value(I - 1) = MyValue
@@ -369,7 +369,7 @@ Partial Public Class Form1
     ''' </summary>
     Public Function GetValue(ByVal MyID As String) As Double
         Dim I As Integer
-        For I = 1 To ID.Count - 1
+        For I = 1 To ID.Count
             If MyWriteOnly(I - 1) = False Then
                 If ID(I - 1).Equals(MyID) Then
                     GetValue = ID_Value(I - 1)
@@ -475,7 +475,7 @@ Partial Public Class Form1
                 End If
                 If RampSoakIsEndless = False And RampSoakIsUnknown = False And RampSoakIsHolding = False Then
                     If RampSoak.TimeRemaining.TotalSeconds >= 0 Then
-                        If RampSoak.TimeRemaining.TotalDays > 1 Then
+                        If RampSoak.TimeRemaining.TotalDays >= 1 Then
                             S = RampSoak.TimeRemaining.ToString("dd\.hh\:mm\:ss")
                         Else
                             S = RampSoak.TimeRemaining.ToString("hh\:mm\:ss")
@@ -491,13 +491,13 @@ Partial Public Class Form1
             Else
                 ReadRequest("SV")
 
-                RampSoakEstimatedRunTime = RSControllerEstimate
+                RampSoakEstimatedRunTime = TimeSpan.FromSeconds(RSControllerEstimate.TotalSeconds * RampSoakTimeUnit)
                 S = "Est.Runtime: "
                 ' The estimate is multiplied by RampSoakTimeUnit. For example, 90 times 60 gives
                 ' 5400 s, shown as "01:30:00:".
                 TotalRunTime = RSControllerEstimate.TotalSeconds * RampSoakTimeUnit
                 RSDeltaTime = TimeSpan.FromSeconds(TotalRunTime)
-                If RSDeltaTime.TotalDays > 1 Then
+                If RSDeltaTime.TotalDays >= 1 Then
                     S = S + RSDeltaTime.ToString("dd\.hh\:mm\:ss\:")
                 Else
                     S = S + RSDeltaTime.ToString("hh\:mm\:ss\:")

@@ -87,6 +87,7 @@ Partial Public Class Form1
             End If
         End If
         g.DrawString(drawString, drawFont, drawBrush, drawPoint, drawFormat)
+        drawBrush.Dispose() : drawFont.Dispose() : drawFormat.Dispose()
 
     End Sub
 
@@ -123,9 +124,9 @@ Partial Public Class Form1
         ' keeps its current set point.
         If range = 0 Then
             WriteRequest("SV", CInt(output))
-            ' Only the no-decimal menu handler sets this in the controller's own units; the
-            ' one-decimal handler multiplies it by 10 before writing it back.
-            LastDecSV = output * GetDP()
+            ' Kept in display units, as the no-decimal menu handler keeps it; the one-decimal
+            ' handler multiplies it by 10 before writing it back.
+            LastDecSV = output / GetDP()
             SVHasFocus = False
             SetSVButton.Enabled = False
         End If
@@ -523,9 +524,9 @@ Partial Public Class Form1
     Public Function SecondsToTime(ByVal MySecs As ULong) As String
         Dim result As String = ""
         Dim span As TimeSpan = TimeSpan.FromSeconds(MySecs)
-        ' Days appear only when the span is over one day. For example, 90000 seconds gives
+        ' Days appear once the span reaches one day. For example, 90000 seconds gives
         ' "01.01:00:00".
-        If span.TotalDays > 1 Then
+        If span.TotalDays >= 1 Then
             result = span.ToString("dd\.hh\:mm\:ss")
         Else
             result = span.ToString("hh\:mm\:ss")

@@ -111,7 +111,7 @@ Partial Public Class Form1
                 ' Rounds up to the next multiple of 10, so 23.4 gives 30. An exact multiple still
                 ' gains 10, so 30 gives 40.
                 MyYMax = MyYMax + 10 - MyYMax Mod 10
-                MyYMin = MyYMin - 10 + MyYMin Mod 10
+                MyYMin = MyYMin - 10 - MyYMin Mod 10
             End If
         Else
             MyYMax = DisplayParameter.YMax
@@ -275,7 +275,7 @@ Partial Public Class Form1
         ' Whole-number limits print their labels without a decimal.
         If MyYMin0 Mod 1 = 0 And MyYMax0 Mod 1 = 0 Then ValueFormat = "#"
 
-        ' Three cases follow: a range all at or above zero, all below zero, and spanning zero.
+        ' Three cases follow: a range all at or above zero, all at or below zero, and spanning zero.
         ' Lines step out from zero, so they fall on multiples of the step.
         If MyYMin0 >= 0 Then
             For MyY = MyPU To MyYMax0 Step MyPU
@@ -296,7 +296,7 @@ Partial Public Class Form1
             Next MyY       ' next is positive value loop
         End If
 
-        If MyYMax0 < 0 Then
+        If MyYMax0 <= 0 Then
             For MyY = -MyPU To MyYMin0 Step -MyPU
                 If MyY < MyYMax0 Then
                     MyYMins = CInt(MyYZero - MyY * MyYFactor)
@@ -393,7 +393,8 @@ Partial Public Class Form1
                     (1 + NumtoShow / MyXTimeStep / SymbolLine))
         If LabelSpace = 0 Then Return
 
-        Do While KyTime / LabelSpace > 0.9
+        ' The step between labels doubles until they fit, or until it spans the whole window.
+        Do While KyTime / LabelSpace > 0.9 And SymbolLine < NumtoShow
             SymbolLine = SymbolLine * 2
             KyTime = CInt(StringSize.Width)
         Loop
@@ -435,6 +436,7 @@ Partial Public Class Form1
         ' Draw Time Value
         g.DrawString(LineString, MyFont, MyBrush, StringSize.Width,
                     g.ClipBounds.Height - 3 - xLeft - MyFont.Height)
+        MyBrush.Dispose()
 
         If HScrollBar.Enabled Then
             LineString = SecondsToTime(MyXMax + HScrollBar.Value)
@@ -464,13 +466,13 @@ Partial Public Class Form1
 
         If SymbolLine = 0 Then Return
         If HScrollBar.Enabled Then
-            ' Seconds by which the window end is past a label boundary. Delta moves every tick
-            ' left by that many seconds' worth of pixels, so ticks follow the data while
-            ' scrolling. For example, an end at 725 s with a 1-minute step gives 5 s, that is 5 *
+            ' Seconds by which the window end is past a whole minute, where the labels fall.
+            ' Delta moves every tick left by that many seconds' worth of pixels, so ticks follow
+            ' the data while scrolling. For example, an end at 725 s gives 5 s, that is 5 *
             ' MyXDiff px.
-            MyMod = CInt((MyXMax + HScrollBar.Value) Mod (60 / SymbolLine))
+            MyMod = CInt((MyXMax + HScrollBar.Value) Mod 60)
         Else
-            MyMod = CInt(MyXMax Mod (60 / SymbolLine))
+            MyMod = CInt(MyXMax Mod 60)
         End If
 
         Delta = MyMod * MyXDiff
@@ -659,7 +661,7 @@ Partial Public Class Form1
                     ' values going up. For example, OUTL 500 with xLeft 80 gives -19 px.
                     OutlValue = -(MyData(MyX1).OUTL / 1000) * (xLeft / 2) * 0.95
                     OutlY2Avg = 0
-                    If MyX1 > 1 Then OutlY2Avg = -(MyData(MyIndex(MyX1 - PointStep, 2938)).OUTL / 1000) * (xLeft / 2) * 0.95
+                    If MyX1 > 1 Then OutlY2Avg = -(MyData(MyIndex(MyX1 - 1, 2938)).OUTL / 1000) * (xLeft / 2) * 0.95
 
                     If MyData(MyX1).OUTL <> 0 Then
                         xPixel = StringWidthPixels0 + 4
@@ -684,7 +686,7 @@ Partial Public Class Form1
                         MyX2 = 3
                         MyY2 = 3
                         If MyData(MyX1).OUTL > 0 Then
-                            If yPixel <= YLoadDraw And MyY2 <= YLoadDraw Then g.FillRectangle(Brushes.Red, xPixel, yPixel, MyX2, MyY2)
+                            If yPixel > YLoadDraw Then g.FillRectangle(Brushes.Red, xPixel, yPixel, MyX2, MyY2)
                         Else
                             g.FillRectangle(Brushes.Blue, xPixel, yPixel, MyX2, MyY2)
                         End If
@@ -719,7 +721,7 @@ Partial Public Class Form1
 
                     MyX2 = 12
                     MyY2 = 12
-                    If MyData(MyX1).OUTL > 0 Then
+                    If MyData(MyData.Count - 1).OUTL > 0 Then
                         g.DrawEllipse(Pens.Blue, xPixel, yPixel, MyX2, MyY2)
                         g.FillRectangle(Brushes.Red, xPixel + 5, yPixel + 5, 3, 3)
                     Else

@@ -299,7 +299,7 @@ Partial Public Class Form1
         Next x
 
         ' These RampSoak controls are locked only if the form is open now; StopRunning re-enables
-        ' the transfer buttons and grid either way.
+        ' the transfer buttons, grid and band either way.
         If RampSoak.Visible Then
             'disable referenced setting buttons
             RampSoak.SaveToControllerButton.Enabled = False
@@ -358,6 +358,9 @@ Partial Public Class Form1
         RampSoak.RBSeconds.Enabled = True
         RampSoak.RBMinutes.Enabled = True
         RampSoak.DG.Enabled = True
+        RampSoak.Label3.Enabled = True
+        RampSoak.tbBand.Enabled = True
+        RampSoak.Label4.Enabled = True
     End Sub
     'SEE ATCLEARBUTTONS FOR A SIMILAR CLASS
 #End Region
@@ -481,6 +484,11 @@ Partial Public Class Form1
         Timer1.Enabled = False
 
         SaveAll.FileLoadAll()          'Use the currently set settings File menu name as the source
+        ' A cancelled or unreadable file is not written: the forms and Timer1 come back on.
+        If SaveAll.CancelFlag Then
+            RampSoak.Enabled = True : AutoTune.Enabled = True : Me.Enabled = True : Timer1.Enabled = True
+            Exit Sub
+        End If
         SaveAll.SaveAllToController() 'Then write to the controller
         ' Reading back after the write makes the displays below show what the controller actually
         ' holds.

@@ -144,7 +144,7 @@ Public Class RampSoak
         ' drawn inactive.
         If sf = 52 Or sf = 53 Then 'change the background to gray in the "inactive" zone.
             MyBGC = Color.LightGray
-            DenyEditFlag = True
+            DenyEditFlag = False
         End If
         ' Only loop-back steps (codes 51 down to 45) use a repeat count, so the repeats cell is
         ' gray for NEXT, HOLD and END.
@@ -337,13 +337,13 @@ Public Class RampSoak
         'Next find where the end-point is so the pb's and buttons can be enabled
         Form1.RampSoakCount = 8 'initial value
         ' RampSoakCount becomes the index of the first step that ends the program by END, HOLD or
-        ' a 9999 repeat. DrawPB grays every picture after it.
+        ' a 9999 repeat on a step other than NEXT. DrawPB grays every picture after it.
         For R = 0 To 7
             If (Form1.RampSoakProg(R).SF = 52) Or (Form1.RampSoakProg(R).SF = 53) Then
                 Form1.RampSoakCount = R
                 Exit For
             End If
-            If Form1.RampSoakProg(R).LN = 9999 Then
+            If Form1.RampSoakProg(R).LN = 9999 And Form1.RampSoakProg(R).SF <> 54 Then
                 Form1.RampSoakCount = R
                 Exit For
             End If
@@ -555,7 +555,7 @@ Public Class RampSoak
         ms = CalculateRunTime()
         UnitText = " seconds"
         If ms >= 0 Then
-            Form1.RampSoakEstimatedRunTime = TimeSpan.FromSeconds(ms)
+            Form1.RampSoakEstimatedRunTime = TimeSpan.FromSeconds(If(Form1.GetValue("TUNT") = 35, ms * 60, ms))
             Form1.RampSoakIsEndless = False
         Else
             Form1.RampSoakIsEndless = True
@@ -634,8 +634,8 @@ Public Class RampSoak
                 sw.Write(" " & Format(Form1.GetValue("TUNT"), "#"))
 
             End Using
+            MsgBox("Ramp/Soak program file save complete.", vbOKOnly, "TellaNor - Save to File")
         End If
-        MsgBox("Ramp/Soak program file save complete.", vbOKOnly, "TellaNor - Save to File")
 
     End Sub
 
@@ -808,9 +808,9 @@ Public Class RampSoak
                     If Val(TSplit(1)) = 35 Then ReadString = "Minutes"
                 End If
             End Using
-        End If
 
-        MsgBox("Ramp/Soak program file read complete.", vbOKOnly, "TellaNor - Load from File")
+            MsgBox("Ramp/Soak program file read complete.", vbOKOnly, "TellaNor - Load from File")
+        End If
 
         UpdateDisplay()
 
@@ -1081,6 +1081,7 @@ Public Class RampSoak
             Else
                 g.DrawString(RepStr, MyFont8, Brushes.Blue, 2, 2 * LoopEnd)
             End If
+            MyFont8.Dispose()
 
         End If
 
@@ -1095,6 +1096,7 @@ Public Class RampSoak
             Next i
         End If
         g.DrawRectangle(Pens.Black, 0, 0, width, height)
+        MyFont.Dispose()
     End Sub
 
     Private Sub pb1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pb1.Paint
@@ -1263,8 +1265,8 @@ Public Class RampSoak
         'MyTS is the Timespan value formatted according to its values.
         'Refer to http://msdn.microsoft.com/en-us/library/txafckwd.aspx
         'or search for "standard timespan format string".
-        'The days are only displayed if the time is over one day.
-        If MyTS.TotalDays > 1 Then
+        'The days are only displayed once the time reaches one day.
+        If MyTS.TotalDays >= 1 Then
             ' Backslashes escape '.' and ':' because custom TimeSpan formats reject unescaped
             ' literal characters. dd shows at least two digits.
             Outstr = MyTS.ToString("dd\.hh\:mm\:ss") 'add numbers of days to the string.
@@ -1286,7 +1288,8 @@ Public Class RampSoak
         Else
             tbBand.ForeColor = Color.Black
         End If
-        tbBand.Text = Format(b, "#0.0")
+        ' Text set by the program is formatted at once; what the user types is left as it is.
+        If Not tbBand.Focused Then tbBand.Text = Format(b, "#0.0")
         Label4.Text = "|PV-SV| must be <= " & Format(Math.Abs(b), "#0.0") & Chr(176) & vbCrLf & "to advance to next step."
 
 
@@ -1349,7 +1352,7 @@ Public Class RampSoak
                 Dim OutText As String
                 CT = Form1.GetValue("TUNT")
                 OutText = "Est.Runtime: "
-                MySec = EstimatedRuntime().TotalSeconds * 60
+                MySec = EstimatedRuntime().TotalSeconds
                 MyTS = TimeSpan.FromSeconds(MySec)
                 If CT = 34 Then OutText = OutText & MyTS.ToString
                 If CT = 35 Then OutText = OutText & EstimatedRuntime().ToString

@@ -311,7 +311,7 @@ Public Class SaveAll
             If LoLimit >= HiLimit Then
                 Temp = LoLimit
                 LoLimit = HiLimit
-                HiLimit = LoLimit
+                HiLimit = Temp
             End If
 
             '='=================================================================================  
@@ -328,7 +328,7 @@ Public Class SaveAll
             Count = 8
             ' Any exception stops the pass at the failing line, and values already applied are
             ' kept. A non-empty line without "=" makes V(1) fail, and so does a bad value for
-            ' CBool. SaveSession still runs afterwards.
+            ' CBool. The line is shown, and the load ends as cancelled, without SaveSession.
             Try
 
                 While FileReader1.Peek() >= 0
@@ -596,13 +596,15 @@ Public Class SaveAll
                 End While
             Catch Ex As Exception
                 FileReader1.Close()
+                MsgBox("This line could not be read, so the file was not loaded past it:" & vbCrLf & B, MsgBoxStyle.OkOnly, "TellaNor - Load from File")
+                CancelFlag = True
+                Exit Sub
             End Try
 
             FileReader1.Close()
 
             CancelFlag = False
-            ' The session is saved after every load that was not cancelled, including one that
-            ' stopped early.
+            ' The session is saved after every load that was read to its end.
             Form1.SaveSession() 'Save this session
 
         Else

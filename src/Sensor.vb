@@ -90,11 +90,11 @@ Public Class Sensor
         r3 = r2 + 69
         r4 = r3 + 60
         r5 = r4 + 69
-        g.DrawRectangle(Pens.Black, 0, 0, g.ClipBounds.Width - 1, 78)
+        g.DrawRectangle(Pens.Black, 0, 0, PictureBox1.Width - 1, 78)
         ' Row lines at 18, 38 and 58 sit just above the text rows at 20, 40 and 60.
-        g.DrawLine(Pens.Black, 0, 18, g.ClipBounds.Width - 1, 18)
-        g.DrawLine(Pens.Black, 0, 38, g.ClipBounds.Width - 1, 38)
-        g.DrawLine(Pens.Black, 0, 58, g.ClipBounds.Width - 1, 58)
+        g.DrawLine(Pens.Black, 0, 18, PictureBox1.Width - 1, 18)
+        g.DrawLine(Pens.Black, 0, 38, PictureBox1.Width - 1, 38)
+        g.DrawLine(Pens.Black, 0, 58, PictureBox1.Width - 1, 58)
 
         g.DrawLine(Pens.Black, r1 - 2, 0, r1 - 2, 78)
         g.DrawLine(Pens.Black, r2 - 2, 0, r2 - 2, 78)
@@ -128,5 +128,6 @@ Public Class Sensor
         g.DrawString("OFF", textfont, Brushes.Black, r3, 60)
         g.DrawString("OFF", textfont, Brushes.Black, r4, 60)
         g.DrawString("ON", textfont, Brushes.Black, r5, 60)
+        textfont.Dispose() : b.Dispose()
     End Sub
 End Class

@@ -38,6 +38,15 @@ Public Class ParameterTests
         ChooseFile(Nothing)
         Thread.Sleep(300)
         OnUi(Sub() Assert.True(Forms.SaveAll.CancelFlag))
+        File.AppendAllLines(Atec, {"OUTLHalf=maybe"})
+        Post(Sub() Forms.Form1.ToolStripMenuItem1.PerformClick())
+        ChooseFile(Atec)
+        Assert.Equal("This line could not be read, so the file was not loaded past it:" & vbCrLf & "OUTLHalf=maybe", Answer())
+        Thread.Sleep(300)
+        OnUi(Sub()
+                 Assert.True(Forms.SaveAll.CancelFlag)
+                 Assert.Equal(0, Application.OpenForms.Cast(Of Form)().Count(Function(f) f.Visible And f.GetType().Name = "MessageBoxForm"))
+             End Sub)
         File.Delete(Atec)
     End Sub
 
@@ -75,6 +84,11 @@ Public Class ParameterTests
                  Assert.True(Forms.Form1.SCButton.Enabled And Forms.Form1.ReStartButton.Enabled)
                  Assert.Equal("22.2", Forms.AutoTune.tbPB1.Text)
              End Sub)
+        Post(Sub() Forms.Form1.ToolStripMenuItem4.PerformClick())
+        ChooseFile(Nothing)
+        WaitFor(Function() Forms.Form1.Enabled And Forms.Form1.Timer1.Enabled)
+        Thread.Sleep(1500)
+        Assert.Equal(0, OnUi(Function() Application.OpenForms.Cast(Of Form)().Count(Function(f) f.Visible And f.GetType().Name = "MessageBoxForm")))
         File.Delete(Atec)
     End Sub
 

@@ -193,6 +193,7 @@ Friend Module Ui
         SetRegister(&H2, 0)
         SetRegister(&H1003, 0)
         SetRegister(&H2A, 31)
+        SetRegister(&H2E, 34)
         FreshMainWindow()
         Connected()
         Settled()
