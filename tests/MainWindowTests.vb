@@ -84,6 +84,14 @@ Public Class MainWindowTests
                  Assert.Equal(4, Forms.Form1.DisplayParameter.DisplayRange)
                  Assert.False(Forms.Form1.DisplayParameter.AutoDefined)
                  Assert.True(Forms.Form1.Enabled)
+                 ' A 10-minute chart only a little wider than its time labels still draws.
+                 Forms.Form1.DisplayParameter.DisplayRange = 1
+                 For Width = 500 To 700 Step 4
+                     Using Chart As New Bitmap(Width, 200), g As Graphics = Graphics.FromImage(Chart)
+                         g.SetClip(New Rectangle(0, 0, Width, 200))
+                         Forms.Form1.DrawStripChart(g, 1)
+                     End Using
+                 Next
              End Sub)
     End Sub
 
