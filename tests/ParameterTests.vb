@@ -45,7 +45,7 @@ Public Class ParameterTests
         Thread.Sleep(300)
         OnUi(Sub()
                  Assert.True(Forms.SaveAll.CancelFlag)
-                 Assert.Equal(0, Application.OpenForms.Cast(Of Form)().Count(Function(f) f.Visible And f.GetType().Name = "MessageBoxForm"))
+                 Assert.Null(OpenForm("MessageBoxForm"))
              End Sub)
         File.Delete(Atec)
     End Sub
@@ -88,7 +88,7 @@ Public Class ParameterTests
         ChooseFile(Nothing)
         WaitFor(Function() Forms.Form1.Enabled And Forms.Form1.Timer1.Enabled)
         Thread.Sleep(1500)
-        Assert.Equal(0, OnUi(Function() Application.OpenForms.Cast(Of Form)().Count(Function(f) f.Visible And f.GetType().Name = "MessageBoxForm")))
+        Assert.Null(OnUi(Function() OpenForm("MessageBoxForm")))
         File.Delete(Atec)
     End Sub
 

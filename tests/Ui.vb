@@ -81,7 +81,7 @@ Friend Module Ui
         Loop
     End Sub
 
-    Private Function OpenForm(ByVal TypeName As String) As Form
+    Public Function OpenForm(ByVal TypeName As String) As Form
         Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.GetType().FullName.EndsWith(TypeName))
     End Function
 
