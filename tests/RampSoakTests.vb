@@ -116,15 +116,6 @@ Public Class RampSoakTests
                  Forms.Form1.RSStartButton.PerformClick()
              End Sub)
         WaitFor(Function() Forms.Form1.RampSoaking)
-        OnUi(Sub() Assert.False(Forms.RampSoak.tbBand.Enabled))
-        OnUi(Sub() Forms.Form1.RSStopButton.PerformClick())
-        WaitFor(Function() Not Forms.Form1.RampSoaking And Forms.Form1.Q_Count = 0)
-        Assert.Equal(4, Register(&H2))
-        Assert.Equal(0, Register(&H1003))
-        OnUi(Sub() Assert.True(Forms.RampSoak.tbBand.Enabled))
-
-        OnUi(Sub() Forms.Form1.RSStartButton.PerformClick())
-        WaitFor(Function() Forms.Form1.RampSoaking)
         Post(Sub() Forms.Form1.ProcessDataAvailable("WKERNO", 4096))
         Assert.Equal("PDA: WKERNO: Sensor input is open.", Answer())
         OnUi(Sub()
@@ -133,6 +124,16 @@ Public Class RampSoakTests
              End Sub)
         WaitFor(Function() Forms.Form1.Q_Count = 0)
         Assert.Equal(0, Register(&H2))
+
+        ' Stopped last, as its PROG reply puts the unit button back for the tests that follow.
+        OnUi(Sub() Forms.Form1.RSStartButton.PerformClick())
+        WaitFor(Function() Forms.Form1.RampSoaking)
+        OnUi(Sub() Assert.False(Forms.RampSoak.tbBand.Enabled))
+        OnUi(Sub() Forms.Form1.RSStopButton.PerformClick())
+        WaitFor(Function() Not Forms.Form1.RampSoaking And Forms.Form1.Q_Count = 0)
+        Assert.Equal(4, Register(&H2))
+        Assert.Equal(0, Register(&H1003))
+        OnUi(Sub() Assert.True(Forms.RampSoak.tbBand.Enabled))
     End Sub
 
     ''' <summary>The rows of column X that DrawPB paints black for step Index on a 160 x 100 picture, inside its frame.</summary>
