@@ -128,7 +128,7 @@ Public Class AutoTune
         Dim MyInt As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = CDbl(Val(MyTxt))
+        MyInt = Val(MyTxt)
         If MyInt < -200 Then MyInt = 0
         If MyInt > 200 Then MyInt = 0
         Form1.SetValue(CtlName, MyInt)
@@ -185,7 +185,7 @@ Public Class AutoTune
         Dim MyInt As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = CDbl(Val(MyTxt))
+        MyInt = Val(MyTxt)
         If MyInt < 0 Then MyInt = 0
         If MyInt > 100 Then MyInt = 100
         Form1.SetValue(CtlName, MyInt)
@@ -228,7 +228,7 @@ Public Class AutoTune
         Dim MyInt As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = CDbl(Val(MyTxt))
+        MyInt = Val(MyTxt)
         If MyInt < 0 Then MyInt = 0
         If MyInt > 51 Then MyInt = 51
         Form1.SetValue(CtlName, MyInt)
@@ -243,7 +243,7 @@ Public Class AutoTune
         Dim MyInt As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = CDbl(Val(MyTxt))
+        MyInt = Val(MyTxt)
         If MyInt < 0 Then MyInt = 0
         If MyInt > 100 Then MyInt = 100
         Form1.SetValue(CtlName, MyInt)
@@ -258,7 +258,7 @@ Public Class AutoTune
         Dim LowLimit, HighLimit, oldvalue, MyInt As Double
         Dim i, j, k As Single
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = CDbl(Val(MyTxt))
+        MyInt = Val(MyTxt)
         LowLimit = Form1.GetValue("LOLT")
         HighLimit = Form1.GetValue("HILT")
 
@@ -903,7 +903,7 @@ Public Class AutoTune
     Private Sub tbHighLimit_LostFocus(sender As Object, e As System.EventArgs) Handles tbHighLimit.LostFocus
         Dim Setpoint, oldvalue, newvalue As Double
         oldvalue = Form1.GetValue("HILT")
-        newvalue = CDbl(Val(tbHighLimit.Text))
+        newvalue = Val(tbHighLimit.Text)
         If newvalue < -70 Then newvalue = -70
         If newvalue > 1000 Then newvalue = 1000
 
@@ -939,7 +939,7 @@ Public Class AutoTune
     Private Sub tbLowLimit_LostFocus(sender As Object, e As System.EventArgs) Handles tbLowLimit.LostFocus
         Dim Setpoint, oldvalue, newvalue As Double
         oldvalue = Form1.GetValue("LOLT")
-        newvalue = CDbl(Val(tbLowLimit.Text))
+        newvalue = Val(tbLowLimit.Text)
         If newvalue < -70 Then newvalue = -70
         If newvalue > 100 Then newvalue = 100
         Setpoint = Form1.GetValue("SV")

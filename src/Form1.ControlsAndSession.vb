@@ -245,7 +245,7 @@ Partial Public Class Form1
         DrawStripChart(e.Graphics, 1)
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub LoadParametersFromFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadParametersFromFileToolStripMenuItem.Click
         SVHasFocus = False
         SVChanging = False
         SetSVButton.Enabled = False
@@ -258,7 +258,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub LoadParametersFromControllerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadParametersFromControllerToolStripMenuItem.Click
         SVHasFocus = False
         SVChanging = False
         SetSVButton.Enabled = False
@@ -385,7 +385,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub SaveParamete4resToFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveParamete4resToFileToolStripMenuItem.Click
+    Private Sub SaveParametersToFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveParametersToFileToolStripMenuItem.Click
 
         SaveAll.FileSaveAll()
     End Sub
@@ -470,7 +470,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub ToolStripMenuItem3_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub UseDecimalPoint000ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UseDecimalPoint000ToolStripMenuItem.Click
         ' This handler switches to one-decimal display, so it does nothing if that mode is already
         ' active.
         If GetDP() = 10 Then Exit Sub

@@ -36,23 +36,23 @@ Partial Public Class Form1
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
-        Me.NewToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LoadParametersFromFileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LoadParametersFromControllerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
-        Me.SaveParamete4resToFileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SaveParametersToFileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SaveParametersToControllerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LoadFromFileThenSaveToControllerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UseDecimalPoint000ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.NoDecimalPoint000ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
         Me.SensorTypeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripTextBox1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ATRunningButton = New System.Windows.Forms.Button()
         Me.ErrorDetectTimer = New System.Windows.Forms.Timer(Me.components)
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -311,45 +311,45 @@ Partial Public Class Form1
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolStripMenuItem, Me.SettingsToolStripMenuItem, Me.HelpToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.SettingsToolStripMenuItem, Me.HelpToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(833, 24)
         Me.MenuStrip1.TabIndex = 31
         Me.MenuStrip1.Text = "MenuStrip1"
         '
-        'NewToolStripMenuItem
+        'FileToolStripMenuItem
         '
-        Me.NewToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.ToolStripSeparator2, Me.SaveParamete4resToFileToolStripMenuItem, Me.SaveParametersToControllerToolStripMenuItem, Me.ToolStripSeparator4, Me.ToolStripMenuItem4, Me.ToolStripSeparator1, Me.ExitToolStripMenuItem})
-        Me.NewToolStripMenuItem.Name = "NewToolStripMenuItem"
-        Me.NewToolStripMenuItem.Size = New System.Drawing.Size(37, 20)
-        Me.NewToolStripMenuItem.Text = "File"
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LoadParametersFromFileToolStripMenuItem, Me.LoadParametersFromControllerToolStripMenuItem, Me.ToolStripSeparator2, Me.SaveParametersToFileToolStripMenuItem, Me.SaveParametersToControllerToolStripMenuItem, Me.ToolStripSeparator4, Me.LoadFromFileThenSaveToControllerToolStripMenuItem, Me.ToolStripSeparator1, Me.ExitToolStripMenuItem})
+        Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
+        Me.FileToolStripMenuItem.Size = New System.Drawing.Size(37, 20)
+        Me.FileToolStripMenuItem.Text = "File"
         '
-        'ToolStripMenuItem1
+        'LoadParametersFromFileToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.Enabled = False
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(274, 22)
-        Me.ToolStripMenuItem1.Text = "Load Parameters from File..."
+        Me.LoadParametersFromFileToolStripMenuItem.Enabled = False
+        Me.LoadParametersFromFileToolStripMenuItem.Name = "LoadParametersFromFileToolStripMenuItem"
+        Me.LoadParametersFromFileToolStripMenuItem.Size = New System.Drawing.Size(274, 22)
+        Me.LoadParametersFromFileToolStripMenuItem.Text = "Load Parameters from File..."
         '
-        'ToolStripMenuItem2
+        'LoadParametersFromControllerToolStripMenuItem
         '
-        Me.ToolStripMenuItem2.Enabled = False
-        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
-        Me.ToolStripMenuItem2.Size = New System.Drawing.Size(274, 22)
-        Me.ToolStripMenuItem2.Text = "Load Parameters from Controller"
+        Me.LoadParametersFromControllerToolStripMenuItem.Enabled = False
+        Me.LoadParametersFromControllerToolStripMenuItem.Name = "LoadParametersFromControllerToolStripMenuItem"
+        Me.LoadParametersFromControllerToolStripMenuItem.Size = New System.Drawing.Size(274, 22)
+        Me.LoadParametersFromControllerToolStripMenuItem.Text = "Load Parameters from Controller"
         '
         'ToolStripSeparator2
         '
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         Me.ToolStripSeparator2.Size = New System.Drawing.Size(271, 6)
         '
-        'SaveParamete4resToFileToolStripMenuItem
+        'SaveParametersToFileToolStripMenuItem
         '
-        Me.SaveParamete4resToFileToolStripMenuItem.Enabled = False
-        Me.SaveParamete4resToFileToolStripMenuItem.Name = "SaveParamete4resToFileToolStripMenuItem"
-        Me.SaveParamete4resToFileToolStripMenuItem.Size = New System.Drawing.Size(274, 22)
-        Me.SaveParamete4resToFileToolStripMenuItem.Text = "Save Parameters to File..."
+        Me.SaveParametersToFileToolStripMenuItem.Enabled = False
+        Me.SaveParametersToFileToolStripMenuItem.Name = "SaveParametersToFileToolStripMenuItem"
+        Me.SaveParametersToFileToolStripMenuItem.Size = New System.Drawing.Size(274, 22)
+        Me.SaveParametersToFileToolStripMenuItem.Text = "Save Parameters to File..."
         '
         'SaveParametersToControllerToolStripMenuItem
         '
@@ -363,12 +363,12 @@ Partial Public Class Form1
         Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
         Me.ToolStripSeparator4.Size = New System.Drawing.Size(271, 6)
         '
-        'ToolStripMenuItem4
+        'LoadFromFileThenSaveToControllerToolStripMenuItem
         '
-        Me.ToolStripMenuItem4.Enabled = False
-        Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
-        Me.ToolStripMenuItem4.Size = New System.Drawing.Size(274, 22)
-        Me.ToolStripMenuItem4.Text = "Load from File then Save to Controller"
+        Me.LoadFromFileThenSaveToControllerToolStripMenuItem.Enabled = False
+        Me.LoadFromFileThenSaveToControllerToolStripMenuItem.Name = "LoadFromFileThenSaveToControllerToolStripMenuItem"
+        Me.LoadFromFileThenSaveToControllerToolStripMenuItem.Size = New System.Drawing.Size(274, 22)
+        Me.LoadFromFileThenSaveToControllerToolStripMenuItem.Text = "Load from File then Save to Controller"
         '
         'ToolStripSeparator1
         '
@@ -383,17 +383,17 @@ Partial Public Class Form1
         '
         'SettingsToolStripMenuItem
         '
-        Me.SettingsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem3, Me.NoDecimalPoint000ToolStripMenuItem, Me.ToolStripSeparator3, Me.SensorTypeToolStripMenuItem})
+        Me.SettingsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UseDecimalPoint000ToolStripMenuItem, Me.NoDecimalPoint000ToolStripMenuItem, Me.ToolStripSeparator3, Me.SensorTypeToolStripMenuItem})
         Me.SettingsToolStripMenuItem.Name = "SettingsToolStripMenuItem"
         Me.SettingsToolStripMenuItem.Size = New System.Drawing.Size(61, 20)
         Me.SettingsToolStripMenuItem.Text = "Settings"
         '
-        'ToolStripMenuItem3
+        'UseDecimalPoint000ToolStripMenuItem
         '
-        Me.ToolStripMenuItem3.Enabled = False
-        Me.ToolStripMenuItem3.Name = "ToolStripMenuItem3"
-        Me.ToolStripMenuItem3.Size = New System.Drawing.Size(200, 22)
-        Me.ToolStripMenuItem3.Text = "Use Decimal Point 000.0"
+        Me.UseDecimalPoint000ToolStripMenuItem.Enabled = False
+        Me.UseDecimalPoint000ToolStripMenuItem.Name = "UseDecimalPoint000ToolStripMenuItem"
+        Me.UseDecimalPoint000ToolStripMenuItem.Size = New System.Drawing.Size(200, 22)
+        Me.UseDecimalPoint000ToolStripMenuItem.Text = "Use Decimal Point 000.0"
         '
         'NoDecimalPoint000ToolStripMenuItem
         '
@@ -417,16 +417,16 @@ Partial Public Class Form1
         '
         'HelpToolStripMenuItem
         '
-        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripTextBox1})
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutToolStripMenuItem})
         Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
         Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
         Me.HelpToolStripMenuItem.Text = "Help"
         '
-        'ToolStripTextBox1
+        'AboutToolStripMenuItem
         '
-        Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
-        Me.ToolStripTextBox1.Size = New System.Drawing.Size(116, 22)
-        Me.ToolStripTextBox1.Text = "About..."
+        Me.AboutToolStripMenuItem.Name = "AboutToolStripMenuItem"
+        Me.AboutToolStripMenuItem.Size = New System.Drawing.Size(116, 22)
+        Me.AboutToolStripMenuItem.Text = "About..."
         '
         'ATRunningButton
         '

@@ -156,11 +156,11 @@ Partial Public Class Form1
                 ' mutually exclusive.
                 If MyTemp = 30 Then
                     UsingDecimal = False
-                    ToolStripMenuItem3.Checked = False
+                    UseDecimalPoint000ToolStripMenuItem.Checked = False
                     NoDecimalPoint000ToolStripMenuItem.Checked = True
                 ElseIf MyTemp = 31 Then
                     UsingDecimal = True
-                    ToolStripMenuItem3.Checked = True
+                    UseDecimalPoint000ToolStripMenuItem.Checked = True
                     NoDecimalPoint000ToolStripMenuItem.Checked = False
                 Else
                     ' Timer1 is stopped while the message box is open and restarted afterwards.

@@ -393,12 +393,12 @@ Partial Public Class Form1
             ErrorDetectTimer.Enabled = True
             ReadAll()
 
-            ToolStripMenuItem1.Enabled = True
-            ToolStripMenuItem2.Enabled = True
-            SaveParamete4resToFileToolStripMenuItem.Enabled = True
+            LoadParametersFromFileToolStripMenuItem.Enabled = True
+            LoadParametersFromControllerToolStripMenuItem.Enabled = True
+            SaveParametersToFileToolStripMenuItem.Enabled = True
             SaveParametersToControllerToolStripMenuItem.Enabled = True
-            ToolStripMenuItem3.Enabled = True
-            ToolStripMenuItem4.Enabled = True
+            UseDecimalPoint000ToolStripMenuItem.Enabled = True
+            LoadFromFileThenSaveToControllerToolStripMenuItem.Enabled = True
             NoDecimalPoint000ToolStripMenuItem.Enabled = True
             RampSoak.RBSeconds.Enabled = True
             RampSoak.RBMinutes.Enabled = True

@@ -366,7 +366,7 @@ Partial Public Class Form1
 #End Region
 
 #Region "EDIT FUNCTIONS"
-    Private Sub ToolStripTextBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.Click
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         Dim Text As String = "TellaNor v1.0" & vbNewLine & "DALMEVEX CORP. 2017"
         Text = Text & vbNewLine & vbNewLine & "J. Sample, Engineer"
         Text = Text & vbNewLine & "R. Example, Programmer (blame me)"
@@ -475,7 +475,7 @@ Partial Public Class Form1
 
 #Region "Dalmevex Program and Controller Data Synchronization"
 
-    Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub LoadFromFileThenSaveToControllerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadFromFileThenSaveToControllerToolStripMenuItem.Click
         RampSoak.Enabled = False
         AutoTune.Enabled = False
         Me.Enabled = False

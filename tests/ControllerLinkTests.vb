@@ -215,9 +215,9 @@ Public Class ControllerLinkTests
         OnUi(Sub() Forms.Form1.NoDecimalPoint000ToolStripMenuItem.PerformClick())
         WaitFor(Function() Forms.Form1.NoDecimalPoint000ToolStripMenuItem.Checked)
         Assert.Equal({30, 25}, {Register(&H2A), Register(&H0)})
-        OnUi(Sub() Assert.False(Forms.Form1.ToolStripMenuItem3.Checked))
-        OnUi(Sub() Forms.Form1.ToolStripMenuItem3.PerformClick())
-        WaitFor(Function() Forms.Form1.ToolStripMenuItem3.Checked)
+        OnUi(Sub() Assert.False(Forms.Form1.UseDecimalPoint000ToolStripMenuItem.Checked))
+        OnUi(Sub() Forms.Form1.UseDecimalPoint000ToolStripMenuItem.PerformClick())
+        WaitFor(Function() Forms.Form1.UseDecimalPoint000ToolStripMenuItem.Checked)
         Assert.Equal({31, 253}, {Register(&H2A), Register(&H0)})
         WaitFor(Function() Forms.Form1.GetValue("SV") = 25.3)
     End Sub

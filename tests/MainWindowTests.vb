@@ -111,7 +111,7 @@ Public Class MainWindowTests
     Public Sub AboutShowsItsTextAndExitClosesTheProgram()
         MainWindow()
         Dim Main As TellaNor.Form1 = OnUi(Function() Forms.Form1)
-        Post(Sub() Forms.Form1.ToolStripTextBox1.PerformClick())
+        Post(Sub() Forms.Form1.AboutToolStripMenuItem.PerformClick())
         Assert.StartsWith("TellaNor v1.0", Answer())
         OnUi(Sub() Forms.Form1.ExitToolStripMenuItem.PerformClick())
         WaitFor(Function() Main.IsDisposed Or Not Main.Visible)
