@@ -125,17 +125,17 @@ Public Class AutoTune
     ''' nearest bound. For example, 250 gives 0.0 and -15.26 gives -15.3.
     ''' </summary>
     Private Function PVOFLostFocus(ByVal MyTxt As String, ByVal CtlName As String) As String
-        Dim MyInt As Double
+        Dim MyValue As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = Val(MyTxt)
-        If MyInt < -200 Then MyInt = 0
-        If MyInt > 200 Then MyInt = 0
-        Form1.SetValue(CtlName, MyInt)
+        MyValue = Val(MyTxt)
+        If MyValue < -200 Then MyValue = 0
+        If MyValue > 200 Then MyValue = 0
+        Form1.SetValue(CtlName, MyValue)
         ' The change flag compares against what Form1 holds after SetValue, so re-entering the
         ' same number does not raise the reminder.
         If oldvalue <> Form1.GetValue(CtlName) Then Label21.Visible = True
-        Return Format$(MyInt, "#0.0")
+        Return Format$(MyValue, "#0.0")
     End Function
 
     Private Sub tbPB1_LostFocus(sender As System.Object, e As System.EventArgs) Handles tbPB1.LostFocus
@@ -182,15 +182,15 @@ Public Class AutoTune
     ''' 12.0 and text with no leading number gives 0.
     ''' </summary>
     Private Function PBLostFocus(ByVal MyTxt As String, ByVal CtlName As String) As String
-        Dim MyInt As Double
+        Dim MyValue As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = Val(MyTxt)
-        If MyInt < 0 Then MyInt = 0
-        If MyInt > 100 Then MyInt = 100
-        Form1.SetValue(CtlName, MyInt)
+        MyValue = Val(MyTxt)
+        If MyValue < 0 Then MyValue = 0
+        If MyValue > 100 Then MyValue = 100
+        Form1.SetValue(CtlName, MyValue)
         If oldvalue <> Form1.GetValue(CtlName) Then Label21.Visible = True
-        Return Format$(MyInt, "#0.0")
+        Return Format$(MyValue, "#0.0")
     End Function
     ''' <summary>
     ''' TI is a whole count, clamped to 0..3600 to match the 0 - 3600 range label. CInt uses
@@ -225,49 +225,49 @@ Public Class AutoTune
     ''' MR is clamped to 0..51 to match its range label, and keeps one decimal.
     ''' </summary>
     Private Function MRLostFocus(ByVal MyTxt As String, ByVal CtlName As String) As String
-        Dim MyInt As Double
+        Dim MyValue As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = Val(MyTxt)
-        If MyInt < 0 Then MyInt = 0
-        If MyInt > 51 Then MyInt = 51
-        Form1.SetValue(CtlName, MyInt)
+        MyValue = Val(MyTxt)
+        If MyValue < 0 Then MyValue = 0
+        If MyValue > 51 Then MyValue = 51
+        Form1.SetValue(CtlName, MyValue)
         If oldvalue <> Form1.GetValue(CtlName) Then Label21.Visible = True
-        Return Format$(MyInt, "#0.0")
+        Return Format$(MyValue, "#0.0")
     End Function
     ''' <summary>
     ''' AR is clamped to 0..100 percent. It feeds UpdateARBand, so the caller redraws that band
     ''' afterward.
     ''' </summary>
     Private Function ARLostFocus(ByVal MyTxt As String, ByVal CtlName As String) As String
-        Dim MyInt As Double
+        Dim MyValue As Double
         Dim oldvalue As Double
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = Val(MyTxt)
-        If MyInt < 0 Then MyInt = 0
-        If MyInt > 100 Then MyInt = 100
-        Form1.SetValue(CtlName, MyInt)
+        MyValue = Val(MyTxt)
+        If MyValue < 0 Then MyValue = 0
+        If MyValue > 100 Then MyValue = 100
+        Form1.SetValue(CtlName, MyValue)
         If oldvalue <> Form1.GetValue(CtlName) Then Label21.Visible = True
-        Return Format$(MyInt, "#0.0")
+        Return Format$(MyValue, "#0.0")
     End Function
     ''' <summary>
     ''' An auto select point must lie inside LOLT..HILT. For example, with limits 0..300, an entry
     ''' of 350 is stored as 300.
     ''' </summary>
     Private Function ASPLostFocus(ByVal MyTxt As String, ByVal CtlName As String) As String
-        Dim LowLimit, HighLimit, oldvalue, MyInt As Double
+        Dim LowLimit, HighLimit, oldvalue, MyValue As Double
         Dim i, j, k As Single
         oldvalue = Form1.GetValue(CtlName)
-        MyInt = Val(MyTxt)
+        MyValue = Val(MyTxt)
         LowLimit = Form1.GetValue("LOLT")
         HighLimit = Form1.GetValue("HILT")
 
-        If MyInt < LowLimit Then MyInt = LowLimit
-        If MyInt > HighLimit Then MyInt = HighLimit
+        If MyValue < LowLimit Then MyValue = LowLimit
+        If MyValue > HighLimit Then MyValue = HighLimit
         ' This check comes before SetValue and compares with the clamped value. It therefore flags
         ' the change even if the clamp leaves the result different from what was typed.
-        If oldvalue <> MyInt Then Label21.Visible = True
-        Form1.SetValue(CtlName, MyInt)
+        If oldvalue <> MyValue Then Label21.Visible = True
+        Form1.SetValue(CtlName, MyValue)
 
         ' Check for out of order ASPs
         i = CSng(Form1.GetValue("ASP1"))
@@ -288,7 +288,7 @@ Public Class AutoTune
             DownloadButton.Enabled = True
             DownloadCloseButton.Enabled = True
         End If
-        Return Format$(MyInt, "#0.0")
+        Return Format$(MyValue, "#0.0")
     End Function
     Private Sub tbTI1_LostFocus(sender As Object, e As System.EventArgs) Handles tbTI1.LostFocus
         tbTI1.Text = TILostFocus(tbTI1.Text, "TI1")
