@@ -259,9 +259,7 @@ Public Class SaveAll
 
         Dim B As String
         Dim UCS_IN As String
-        Dim Stemp As String
         Dim VarList2 As New ArrayList
-        Dim LPos As Integer
         Dim Bcheck2 As String = ""
         Dim V As String()
 
@@ -318,7 +316,6 @@ Public Class SaveAll
             '= READ ALL OF THE REST OF THE PARAMETERS (BUT NOT CALIBRATE)
             '= NOTE THAT SPOF & PVOF follow DP
             '='=================================================================================  
-            Dim B1 As String
             Dim Bcheck As String
             Dim FileReader1 As StreamReader
             Dim Count As Integer
@@ -621,7 +618,6 @@ Public Class SaveAll
         Dim UCS_IN As String
         Dim D As Double = 0
 
-        Dim B1 As String
         Dim Bcheck As String
         Dim FileReader1 As StreamReader
         FileReader1 = New StreamReader(FullPath)
