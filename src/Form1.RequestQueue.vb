@@ -491,12 +491,12 @@ Partial Public Class Form1
             Else
                 ReadRequest("SV")
 
-                RampSoakEstimatedRunTime = TimeSpan.FromSeconds(RSControllerEstimate.TotalSeconds * RampSoakTimeUnit)
                 S = "Est.Runtime: "
                 ' The estimate is multiplied by RampSoakTimeUnit. For example, 90 times 60 gives
                 ' 5400 s, shown as "01:30:00:".
                 TotalRunTime = RSControllerEstimate.TotalSeconds * RampSoakTimeUnit
                 RSDeltaTime = TimeSpan.FromSeconds(TotalRunTime)
+                RampSoakEstimatedRunTime = RSDeltaTime
                 If RSDeltaTime.TotalDays >= 1 Then
                     S = S + RSDeltaTime.ToString("dd\.hh\:mm\:ss\:")
                 Else
