@@ -65,10 +65,7 @@ Public Class AutoTune
 
         ' Bands are recomputed only after HILT, LOLT, every PB and every AR have been loaded,
         ' because each band depends on all of them.
-        For i As Integer = 1 To 4
-            UpdatePBand(i)
-            UpdateARBand(i)
-        Next
+        UpdateBands()
     End Sub
     ''' <summary>
     ''' Loads values before setting the autotune buttons, so the boxes are filled even when a tune
@@ -922,10 +919,7 @@ Public Class AutoTune
         Else
             Form1.SetValue("HILT", newvalue)
             ' Each band is a share of the span, so all of them follow the new limit.
-            For i As Integer = 1 To 4
-                UpdatePBand(i)
-                UpdateARBand(i)
-            Next
+            UpdateBands()
         End If
 
         If oldvalue <> Form1.GetValue("HILT") Then
@@ -957,14 +951,17 @@ Public Class AutoTune
         Else
             Form1.SetValue("LOLT", newvalue)
             ' Each band is a share of the span, so all of them follow the new limit.
-            For i As Integer = 1 To 4
-                UpdatePBand(i)
-                UpdateARBand(i)
-            Next
+            UpdateBands()
         End If
         If oldvalue <> Form1.GetValue("LOLT") Then
             Label21.Visible = True
         End If
+    End Sub
+    Sub UpdateBands()
+        For i As Integer = 1 To 4
+            UpdatePBand(i)
+            UpdateARBand(i)
+        Next
     End Sub
     ''' <summary>
     ''' PBand is the PB percentage of the span. For example, HILT 200, LOLT 0 and PB 10 give 20,
