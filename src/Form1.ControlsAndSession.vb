@@ -48,6 +48,7 @@ Partial Public Class Form1
         Else
             ATClearButtons()
         End If
+        AutoTune.LoadTextBoxes()
         AutoTune.Show()
     End Sub
 

@@ -350,6 +350,7 @@ Partial Public Class Form1
         ATStartButton.Enabled = True
         ATStopButton.Enabled = False
         ATRunningButton.Enabled = False
+        DegCFButton.Enabled = True
 
         RampSoak.SaveToControllerButton.Enabled = True
         RampSoak.LoadFromControllerButton.Enabled = True

@@ -109,7 +109,7 @@ Public Class RampSoakTests
         WaitFor(Function() Forms.Form1.RampSoakProg(1).ActiveLoopCount = 1, 30)
         WaitFor(Function() Not Forms.Form1.RampSoaking, 30)
         Assert.Equal(0, Register(&H1003))
-        OnUi(Sub() Assert.True(Forms.Form1.RSStartButton.Enabled And Not Forms.Form1.RSStopButton.Enabled))
+        OnUi(Sub() Assert.True(Forms.Form1.RSStartButton.Enabled And Not Forms.Form1.RSStopButton.Enabled And Forms.Form1.DegCFButton.Enabled))
 
         OnUi(Sub()
                  Forms.Form1.RSButton.PerformClick()
@@ -125,7 +125,6 @@ Public Class RampSoakTests
         WaitFor(Function() Forms.Form1.Q_Count = 0)
         Assert.Equal(0, Register(&H2))
 
-        ' Stopped last, as its PROG reply puts the unit button back for the tests that follow.
         OnUi(Sub() Forms.Form1.RSStartButton.PerformClick())
         WaitFor(Function() Forms.Form1.RampSoaking)
         OnUi(Sub() Assert.False(Forms.RampSoak.tbBand.Enabled))
